@@ -392,6 +392,7 @@ Partial Public Class Form3
     Private Sub Form3_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Linking data grid to evidence table
+        Evidence.DefaultView.AllowNew = False
         DataGrid1.SetDataBinding(Evidence, "")
         'Column dimensioning
         Evidence.Columns.Add("Source")

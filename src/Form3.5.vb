@@ -153,7 +153,7 @@ NextEvi:
 		BriefName = Dir(SaveFileDialog1.FileName)
 		' Dir returns the file name without its folder. The last seven characters are dropped, so
 		' "Aff.xBrief" becomes "Aff".
-		BriefName = Left(BriefName, Len(BriefName) - 7)
+		BriefName = Strings.Left(BriefName, Len(BriefName) - 7)
 		Me.Text = BriefName & " - FreeScribe"
 		
 	End Sub

@@ -163,6 +163,10 @@ Partial Public Class Form3
         NotQuiteDone()
     End Sub
 
+    Private Sub MenuItem27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem27.Click
+        NotQuiteDone()
+    End Sub
+
     Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
         If DataGrid1.CurrentRowIndex = -1 Then Exit Sub
         ' Copying runs before deleting so the removed rows reach the clipboard.
@@ -221,7 +225,7 @@ Partial Public Class Form3
                             ' Field 9 lists author numbers, each ending in Chr(1). For example,
                             ' "3" & Chr(1) & "12" & Chr(1) gives authors 3 and 12. Digits after
                             ' the last Chr(1) are not copied.
-                            If Mid$(Clipboard_Source(9, UBound(Clipboard_Source, 2)), Count2, 1) = Chr$(1) Then
+                            If Mid$(Clipboard_Source(9, UBound(Clipboard_Source, 2)), Count2, 1) = Chr(1) Then
 
                                 ' Str$ keeps a leading space for positive numbers, so author 3 is
                                 ' stored as " 3".

@@ -299,6 +299,7 @@ Partial Class Form6
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(216, 20)
         Me.TextBox4.TabIndex = 28
+        AddHandler Me.TextBox4.Leave, AddressOf Me.TextBox4_Leave
         '
         'Label6
         '

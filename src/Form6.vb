@@ -429,6 +429,8 @@ Public Class Form6
             StyleData(11, UBound(StyleData, 2)) = ReparseStyleData(TextBox12.Text)
             StyleData(12, UBound(StyleData, 2)) = ReparseStyleData(TextBox13.Text)
             StyleData(13, UBound(StyleData, 2)) = ReparseStyleData(TextBox14.Text)
+            If ScanDates.Checked = True Then StyleData(14, UBound(StyleData, 2)) = "1" Else StyleData(14, UBound(StyleData, 2)) = "0"
+            StyleData(15, UBound(StyleData, 2)) = DateOutStyle.Text
             ReDim Preserve StyleData(UBound(StyleData, 1), UBound(StyleData, 2) + 1)
 
             DontActivateStyle = True

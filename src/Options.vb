@@ -204,10 +204,10 @@ Public Class Options
             Mid$(StyleToParse, InStr(StyleToParse, ">")) = "]"
         End While
 
-        While InStr(StyleToParse, Chr$(27)) <> 0
+        While InStr(StyleToParse, Chr(27)) <> 0
 
             Dim LocalTemp2 As String
-            LocalTemp2 = Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 1, 2)
+            LocalTemp2 = Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 1, 2)
 
             ' For P and T the second character carries a number as its code minus 29, so Chr(27) &
             ' "P" & Chr(31) gives "<indent2>".
@@ -226,9 +226,9 @@ Public Class Options
             ' "<color=red>".
             If LocalTemp2 = "CF" Then
                 LocalTemp = "<color="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 3, 1)) - 29
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 3 + LocalTempNumber)
+                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 4)
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + LocalTempNumber)
                 ' "$$" marks a code already handled above, so the Select Case leaves LocalTemp
                 ' alone.
                 LocalTemp2 = "$$"
@@ -236,17 +236,17 @@ Public Class Options
 
             If LocalTemp2 = "CB" Then
                 LocalTemp = "<bcolor="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 3, 1)) - 29
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 3 + LocalTempNumber)
+                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 4)
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + LocalTempNumber)
                 LocalTemp2 = "$$"
             End If
 
             If LocalTemp2 = "FT" Then
                 LocalTemp = "<font="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 3, 1)) - 29
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 3 + LocalTempNumber)
+                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 4)
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + LocalTempNumber)
                 LocalTemp2 = "$$"
             End If
 
@@ -270,14 +270,14 @@ Public Class Options
 
             ' Replaces the marker and its two code letters, which are always three characters.
             ' This removes the marker, so the loop moves on to the next one.
-            StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(27)) - 1) & LocalTemp & Mid$(StyleToParse, InStr(StyleToParse, Chr$(27)) + 3)
+            StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) - 1) & LocalTemp & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3)
 
         End While
 
-        While InStr(StyleToParse, Chr$(28)) <> 0
+        While InStr(StyleToParse, Chr(28)) <> 0
 
             Dim LocalTemp2 As String
-            LocalTemp2 = Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 1, 2)
+            LocalTemp2 = Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 1, 2)
 
             If Mid$(LocalTemp2, 1, 1) = "P" Then
                 LocalTemp = "</indent" & Trim$(Str$(Asc(Mid$(LocalTemp2, 2, 1)) - 29)) & ">"
@@ -290,25 +290,25 @@ Public Class Options
 
             If LocalTemp2 = "CF" Then
                 LocalTemp = "</color="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 3, 1)) - 29
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 3 + LocalTempNumber)
+                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 4)
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + LocalTempNumber)
                 LocalTemp2 = "$$"
             End If
 
             If LocalTemp2 = "CB" Then
                 LocalTemp = "</bcolor="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 3, 1)) - 29
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 3 + LocalTempNumber)
+                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 4)
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + LocalTempNumber)
                 LocalTemp2 = "$$"
             End If
 
             If LocalTemp2 = "FT" Then
                 LocalTemp = "</font="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 3, 1)) - 29
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 3 + LocalTempNumber)
+                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 4)
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + LocalTempNumber)
                 LocalTemp2 = "$$"
             End If
 
@@ -327,7 +327,7 @@ Public Class Options
                 Case "$$"
                 Case Else : LocalTemp = "</" & LocalTemp2 & ">"
             End Select
-            StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr$(28)) - 1) & LocalTemp & Mid$(StyleToParse, InStr(StyleToParse, Chr$(28)) + 3)
+            StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) - 1) & LocalTemp & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3)
         End While
 
         ParseStyleForEdit = StyleToParse

@@ -269,6 +269,7 @@ Partial Public Class Form3
         Next temp2
 
         FileClose(1)
+        CType(BindingContext(Evidence), CurrencyManager).Refresh()
         ' The loaded brief counts as saved and unchanged.
         FileModified = False
         FileBeenSaved = True
@@ -451,6 +452,7 @@ InvalidBrief:
         Loop
 
         FileClose(1)
+        CType(BindingContext(Evidence), CurrencyManager).Refresh()
         FileModified = False
         FileBeenSaved = True
         Me.Text = BriefName & " - FreeScribe"

@@ -95,9 +95,6 @@ Public Class Form1
 
         If EvidenceNewTrue = True Then
             Evidence.Rows.Add(Card)
-            ' Mono's DataGrid does not draw the first row added to an empty list until its list
-            ' is refreshed.
-            CType(FForm3.BindingContext(Evidence), CurrencyManager).Refresh()
         Else
             Evidence.Rows(FForm3.DataGrid1.CurrentRowIndex).ItemArray = Card
         End If

@@ -393,7 +393,16 @@ Partial Public Class Form3
 
         'Linking data grid to evidence table
         Evidence.DefaultView.AllowNew = False
+        ' Mono's DataGrid also fails when the first row comes into an empty bound list, so the
+        ' grid is unbound while that row is added.
+        AddHandler Evidence.RowChanging, Sub(s, ev) If Evidence.Rows.Count = 0 Then DataGrid1.SetDataBinding(Nothing, "")
+        AddHandler Evidence.RowChanged, Sub(s, ev) If DataGrid1.DataSource Is Nothing Then DataGrid1.SetDataBinding(Evidence, "")
         DataGrid1.SetDataBinding(Evidence, "")
+        ' Mono leaves the other windows disabled when a modal dialog hides instead of closing, as
+        ' these do, so they are enabled again when one of them hides.
+        For Each Dialog As Form In New Form() {FOptions, FAbout, FFind, FForm5, FForm6}
+            AddHandler Dialog.VisibleChanged, Sub(s, ev) If Not CType(s, Form).Visible Then For Each Open As Form In Application.OpenForms : Open.Enabled = True : Next
+        Next
         'Column dimensioning
         Evidence.Columns.Add("Source")
         ' The move up and move down code copies Item(0) to Item(7), so it relies on exactly these

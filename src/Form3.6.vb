@@ -269,7 +269,6 @@ Partial Public Class Form3
         Next temp2
 
         FileClose(1)
-        CType(BindingContext(Evidence), CurrencyManager).Refresh()
         ' The loaded brief counts as saved and unchanged.
         FileModified = False
         FileBeenSaved = True
@@ -452,7 +451,6 @@ InvalidBrief:
         Loop
 
         FileClose(1)
-        CType(BindingContext(Evidence), CurrencyManager).Refresh()
         FileModified = False
         FileBeenSaved = True
         Me.Text = BriefName & " - FreeScribe"

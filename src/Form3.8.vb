@@ -245,6 +245,8 @@ Partial Public Class Form3
                     TempArray(TempVar2) -= 1
                 Next
             Next
+            Evidence.AcceptChanges()
+            FileModified = True
         Else
             If AskBefore Then
                 ' With no selected rows, only the current row is offered for deletion, named by
@@ -300,7 +302,7 @@ Partial Public Class Form3
                     Call PopulateTreeView(folder, childNode)
                 Next
             End If
-            Dim files() As String = Directory.GetFiles(dir, "*.BRF")
+            Dim files() As String = Directory.GetFiles(dir, "*.brf")
             If files.Length <> 0 Then
                 Dim childNode As TreeNode = Nothing
                 Dim file As String = String.Empty

@@ -1,0 +1,321 @@
+''' <summary>One test a job, run in declaration order on the started program.</summary>
+Public Class JobTests
+
+    <Fact> Public Sub StartScansStylesPluginsAndPreferences()
+        Assert.Equal("Plain", FOptions.StyleList.SelectedItem)
+        Assert.StartsWith(Chr(27) & "FB<TAG>", StyleString)
+        Assert.Equal("MMMM d, yyyy", DateStyle)
+        Assert.Equal("FreeScribe export file (*.fsx)|*.fsx|Plain text (*.txt)|*.txt|All files (*.*)|*.*", FForm3.SaveFileDialog2.Filter)
+        Assert.Equal("fsx2txt.sh", PluginExes(FForm3.SaveFileDialog2.FilterIndex))
+        Assert.Equal("(unset)", FOptions.HomeFolder.Text)
+        Assert.True(FOptions.Autosave.Checked)
+        Assert.Equal("1930", FOptions.BaseYear.Text)
+        Assert.Equal("MDY ", DateParsePref)
+        Assert.Equal("Untitled - FreeScribe", FForm3.Text)
+    End Sub
+
+    <Fact> Public Sub AddsCardRawTextAndSectionHeader()
+        NewSource("Nuclear Winter Revisited", "3/15/2004", "Alan Robock", "Owen Toon")
+        FForm1.TextBox1.Text = "Nuclear war causes famine"
+        FForm1.RichTextBox1.Text = "Smoke would cut harvests."
+        FForm1.Button1.PerformClick()
+        AddCard(0, "", "Read this first.")
+        AddCard(1, "", "Economy")
+        Assert.False(FForm1.Visible)
+        Assert.True(FForm3.DataGrid1.Enabled)
+        Assert.Equal(3, FForm3.DataGrid1.BindingContext(Evidence).Count)
+        Assert.Equal({"1", "Nuclear war causes famine", "Smoke would cut harvests.", "", "3 - Good", "", "", ""}, Evidence.Rows(0).ItemArray)
+        Assert.Equal(" 1" & Chr(1) & " 2" & Chr(1), Sources(9, 1))
+        Assert.Equal("TEXT", Evidence.Rows(1).Item(0))
+        Assert.Equal("HEAD", Evidence.Rows(2).Item(0))
+        Assert.True(FileModified)
+    End Sub
+
+    <Fact> Public Sub EditsCardAndPicksNewImpact()
+        AddCard(0, "old", "text")
+        FForm3.DataGrid1.CurrentRowIndex = 0
+        ClickTool(1)
+        Assert.Equal("old", FForm1.TextBox1.Text)
+        FForm1.TextBox1.Text = "new"
+        Answer(Sub() FForm1.ComboBox2.SelectedIndex = 0, "OK", "Extinction")
+        FForm1.Button1.PerformClick()
+        Assert.Equal(1, Evidence.Rows.Count)
+        Assert.Equal("new", Evidence.Rows(0).Item(1))
+        Assert.Equal("Extinction", Evidence.Rows(0).Item(6))
+    End Sub
+
+    <Fact> Public Sub DeletesAndCutsCards()
+        AddCard(0, "a", "one")
+        AddCard(0, "b", "two")
+        AddCard(0, "c", "three")
+        FForm3.DataGrid1.CurrentRowIndex = 1
+        Answer(Sub() ClickTool(2), "No")
+        Assert.Equal(3, Evidence.Rows.Count)
+        Assert.Contains("""b""?", Answer(Sub() ClickTool(2), "Yes"))
+        Assert.Equal({"a", "c"}, Evidence.Rows.Cast(Of Data.DataRow)().Select(Function(r) r.Item(1)))
+        FForm3.DataGrid1.CurrentRowIndex = 0
+        FForm3.DataGrid1.Select(0)
+        FForm3.MenuItem13.PerformClick()
+        Assert.Equal("c", Evidence.Rows(0).Item(1))
+        Assert.Equal("one", Clipboard_Ev(2, 0))
+    End Sub
+
+    <Fact> Public Sub MovesCardUpAndDown()
+        AddCard(0, "a", "one")
+        AddCard(0, "b", "two")
+        FForm3.DataGrid1.CurrentRowIndex = 1
+        ClickTool(4)
+        Assert.Equal("b", Evidence.Rows(0).Item(1))
+        Assert.Equal(0, FForm3.DataGrid1.CurrentRowIndex)
+        ClickTool(4)
+        Assert.Equal("b", Evidence.Rows(0).Item(1))
+        ClickTool(5)
+        Assert.Equal("a", Evidence.Rows(0).Item(1))
+        Assert.Equal(1, FForm3.DataGrid1.CurrentRowIndex)
+    End Sub
+
+    <Fact> Public Sub EntersAndEditsSourceUnderStandards()
+        FOptions.Standards_Source_Name.Checked = True
+        ClickTool(0)
+        FForm1.Button3.PerformClick()
+        Assert.Contains("Article Title", Answer(Sub() FForm2.Button4.PerformClick(), "OK"))
+        Assert.True(FForm2.Visible)
+        FForm2.TextBox2.Text = "First title"
+        FForm2.Button4.PerformClick()
+        Assert.True(FForm1.Visible)
+        Assert.Equal(2, FForm1.ComboBox1.SelectedIndex)
+        FForm1.Button4.PerformClick()
+        Assert.Equal("First title", FForm2.TextBox2.Text)
+        FForm2.TextBox2.Text = "Second title"
+        FForm2.Button4.PerformClick()
+        FForm1.Button2.PerformClick()
+        Assert.Equal(1, UBound(Sources, 2))
+        Assert.Equal("Second title", Sources(2, 1))
+        Assert.StartsWith("Second title, , ", FForm1.ComboBox1.Items(2))
+    End Sub
+
+    <Fact> Public Sub AddsSavesAndRemovesAuthor()
+        SourceIndependentTrue = True
+        FForm2.Show()
+        FForm2.TextBox9.Text = "Alan Robock"
+        FForm2.Button1.PerformClick()
+        FForm2.CheckedListBox1.SelectedIndex = 0
+        FForm2.TextBox10.Text = "Professor"
+        FForm2.Button3.PerformClick()
+        Assert.Equal("Professor", Authors(2, 1))
+        FForm2.Button2.PerformClick()
+        FForm2.Hide()
+        Assert.Equal(0, FForm2.CheckedListBox1.Items.Count)
+        Assert.Equal("", Authors(1, 1))
+    End Sub
+
+    <Fact> Public Sub NewBriefAsksBeforeDroppingChanges()
+        NewSource("Title", "")
+        FForm1.Button2.PerformClick()
+        AddCard(2, "a", "one")
+        Answer(Sub() FForm3.MenuItem5.PerformClick(), "No")
+        Assert.Equal(1, Evidence.Rows.Count)
+        Answer(Sub() FForm3.MenuItem5.PerformClick(), "Yes")
+        Assert.Equal(0, Evidence.Rows.Count)
+        Assert.Equal(0, UBound(Sources, 2))
+        Assert.Equal({"--- Raw Text Block ---", "--- Section Header ---"}, FForm1.ComboBox1.Items.Cast(Of String)())
+        Assert.Equal("Untitled - FreeScribe", FForm3.Text)
+    End Sub
+
+    <Fact> Public Sub SavesAndOpensBrfAndRefusesOtherFiles()
+        NewSource("Nuclear Winter", "2004", "Alan Robock")
+        FForm1.TextBox1.Text = "famine"
+        FForm1.RichTextBox1.Text = "Smoke cuts harvests."
+        FForm1.Button1.PerformClick()
+        Dim Brief = SavedBrief("Aff.brf")
+        Assert.Equal("Aff - FreeScribe", FForm3.Text)
+        FForm3.MenuItem5.PerformClick()
+        OpenBrief(Brief)
+        Assert.Equal("Aff - FreeScribe", FForm3.Text)
+        Assert.Equal({"1", "famine", "Smoke cuts harvests.", "", "3 - Good", "", "", ""}, Evidence.Rows(0).ItemArray)
+        Assert.Equal("Nuclear Winter", Sources(2, 1))
+        Assert.Equal("Alan Robock", Authors(1, 1))
+        Assert.StartsWith("Nuclear Winter, , ", FForm1.ComboBox1.Items(2))
+        File.WriteAllText(Path.Combine(WorkDir, "notes.brf"), "Not a brief")
+        Assert.Contains("not a valid FreeScribe brief", OpenBrief(Path.Combine(WorkDir, "notes.brf")))
+    End Sub
+
+    <Fact> Public Sub SavesAndOpensXBrief()
+        NewSource("Nuclear Winter", "March 15, 2004", "Alan Robock")
+        FForm1.TextBox1.Text = "famine"
+        FForm1.RichTextBox1.Text = "Smoke, soot & ash."
+        FForm1.Button1.PerformClick()
+        Dim Brief = SavedBrief("Neg.xBrief")
+        Assert.Contains("<EVIDENCE>Smoke%2C+soot+%26+ash.</EVIDENCE>", File.ReadAllText(Brief))
+        FForm3.MenuItem5.PerformClick()
+        OpenBrief(Brief)
+        Assert.Equal("Neg - FreeScribe", FForm3.Text)
+        Assert.Equal("Smoke, soot & ash.", Evidence.Rows(0).Item(2))
+        Assert.Equal("March 15, 2004", Sources(4, 1))
+        Assert.Equal("Alan Robock", Authors(1, 1))
+    End Sub
+
+    <Fact> Public Sub BriefTreeListsAndOpensBriefs()
+        AddCard(0, "", "In the tree.")
+        Dim Home = Path.Combine(WorkDir, "Home")
+        Directory.CreateDirectory(Path.Combine(Home, "Old"))
+        SavedBrief(Path.Combine("Home", "Old", "Tree.brf"))
+        FForm3.MenuItem5.PerformClick()
+        FOptions.HomeFolder.Text = Home
+        Try
+            FForm3.PopulateBriefTree()
+            Dim Leaf = FForm3.TreeView1.Nodes(0).Nodes(0).Nodes(0)
+            Assert.Equal("Tree.brf", Leaf.Text)
+            FForm3.TreeView1.SelectedNode = Leaf
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FForm3.TreeView1, {EventArgs.Empty})
+            Assert.Equal("In the tree.", Evidence.Rows(0).Item(2))
+        Finally
+            FOptions.HomeFolder.Text = "(unset)"
+        End Try
+    End Sub
+
+    Private Function Exported(ByVal Name As String, ByVal Filter As Integer) As String
+        NewSource("Nuclear Winter", "3/15/2004", "Alan Robock", "Owen Toon")
+        FForm1.Button2.PerformClick()
+        AddCard(1, "", "Economy")
+        AddCard(2, "Famine", "Smoke cuts <b>harvests</b>.")
+        Dim FileName = Path.Combine(WorkDir, Name)
+        Answer(Sub() FForm3.MenuItem21.PerformClick(), "Save", FileName, Filter)
+        Return FileName
+    End Function
+
+    <Fact> Public Sub ExportsThroughStyle()
+        Dim Text = File.ReadAllText(Exported("Aff.fsx", 1))
+        Assert.Equal(vbCrLf & Chr(27) & "FB" & Chr(28) & "FB" & vbCrLf & vbCrLf & Chr(27) & "FUECONOMY" & Chr(28) & "FU" & vbCrLf & vbCrLf & Chr(27) & "FBFamine" & Chr(28) & "FB" & vbCrLf &
+                     "Alan Robock and Owen Toon, ""Nuclear Winter"", March 15, 2004" & vbCrLf & "Smoke cuts " & Chr(27) & "FBharvests" & Chr(28) & "FB." & vbCrLf & vbCrLf, Text)
+    End Sub
+
+    <Fact> Public Sub ExportsThroughPlugin()
+        Dim Converted = Exported("Plugged.txt", 2)
+        Assert.True(File.Exists(Path.Combine(WorkDir, "Plugged.fsx")))
+        For Wait = 1 To 100
+            If File.Exists(Converted) AndAlso New FileInfo(Converted).Length > 0 Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
+        Assert.Equal(vbCrLf & vbCrLf & vbCrLf & "ECONOMY" & vbCrLf & vbCrLf & "Famine" & vbCrLf & "Alan Robock and Owen Toon, ""Nuclear Winter"", March 15, 2004" & vbCrLf & "Smoke cuts harvests." & vbCrLf & vbCrLf, File.ReadAllText(Converted))
+    End Sub
+
+    <Fact> Public Sub PastesCardWithSourceAuthorsAndImpact()
+        NewSource("Other", "")
+        FForm1.Button2.PerformClick()
+        NewSource("Nuclear Winter", "2004", "Alan Robock", "Owen Toon")
+        Answer(Sub() FForm1.ComboBox2.SelectedIndex = 0, "OK", "Extinction")
+        FForm1.RichTextBox1.Text = "Smoke cuts harvests."
+        FForm1.Button1.PerformClick()
+        FForm3.DataGrid1.CurrentRowIndex = 0
+        FForm3.DataGrid1.Select(0)
+        FForm3.MenuItem14.PerformClick()
+        Answer(Sub() FForm3.MenuItem5.PerformClick(), "Yes")
+        AddCard(0, "", "Second brief")
+        FForm3.DataGrid1.CurrentRowIndex = 0
+        FForm3.MenuItem15.PerformClick()
+        Assert.Equal("Smoke cuts harvests.", Evidence.Rows(0).Item(2))
+        Assert.Equal("Second brief", Evidence.Rows(1).Item(2))
+        Assert.Equal("Nuclear Winter", Sources(2, Val(Evidence.Rows(0).Item(0))))
+        Assert.Equal({"Alan Robock", "Owen Toon"}, Split(Sources(9, 1), Chr(1)).Where(Function(a) a <> "").Select(Function(a) Authors(1, Val(a))))
+        Assert.Equal(2, FForm2.CheckedListBox1.Items.Count)
+        Assert.Contains("Extinction", FForm1.ComboBox2.Items.Cast(Of String)())
+    End Sub
+
+    <Fact> Public Sub FindSelectsMatchingRowsAndWraps()
+        AddCard(0, "a", "Alpha")
+        AddCard(0, "b", "Famine ahead")
+        AddCard(0, "c", "More FAMINE")
+        FForm3.DataGrid1.CurrentRowIndex = 0
+        FFind.Show()
+        FFind.TextBox1.Text = "famine"
+        FFind.Button1.PerformClick()
+        Assert.Equal(1, FForm3.DataGrid1.CurrentRowIndex)
+        Assert.True(FForm3.DataGrid1.IsSelected(1))
+        FFind.Button1.PerformClick()
+        Assert.Equal(2, FForm3.DataGrid1.CurrentRowIndex)
+        Assert.False(FForm3.DataGrid1.IsSelected(1))
+        FFind.Button1.PerformClick()
+        Assert.Equal(1, FForm3.DataGrid1.CurrentRowIndex)
+        FFind.TextBox1.Text = "drought"
+        Assert.Contains("""drought"" was not found", Answer(Sub() FFind.Button1.PerformClick(), "OK"))
+        FFind.Hide()
+    End Sub
+
+    <Fact> Public Sub AboutShowsVersion()
+        FAbout.Show()
+        Assert.Equal("Version Alpha 0.5", FAbout.Label2.Text)
+        FAbout.Button1.PerformClick()
+        Assert.False(FAbout.Visible)
+    End Sub
+
+    <Fact> Public Sub StatisticsCountCardsAndWords()
+        AddCard(0, "", "one two three")
+        AddCard(0, "", "four")
+        Answer(Sub() FForm3.MenuItem24.PerformClick(), "Close")
+        Dim Stats As String = GetType(Form5).GetField("TextBox1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(FForm5).Text
+        Assert.Contains("You have 2 pieces of evidence", Stats)
+        Assert.Contains("shortest piece of evidence is 1 words, while the longest is 3 words", Stats)
+    End Sub
+
+    <Fact> Public Sub UnfinishedFeaturesSayNotQuiteDone()
+        Assert.Contains("isn't quite done yet", Answer(Sub() FForm3.MenuItem27.PerformClick(), "OK"))
+    End Sub
+
+    <Fact> Public Sub OptionsWritePreferencesThatLoadReads()
+        FOptions.Standards_Tag.Checked = True
+        FOptions.TopYear.Value = 2049
+        FOptions.DateOrder.SelectedIndex = 1
+        FOptions.Button1_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("DMY ", DateParsePref)
+        FOptions.Standards_Tag.Checked = False
+        FOptions.TopYear.Value = 2029
+        FOptions.DateOrder.SelectedIndex = 0
+        LoadPrefs()
+        Assert.True(FOptions.Standards_Tag.Checked)
+        Assert.Equal(2049D, FOptions.TopYear.Value)
+        Assert.Equal("1950", FOptions.BaseYear.Text)
+        Assert.Equal("DMY ", DateParsePref)
+        Assert.Equal("Plain", FOptions.StyleList.SelectedItem)
+        FOptions.Standards_Tag.Checked = False
+        FOptions.TopYear.Value = 2029
+        FOptions.DateOrder.SelectedIndex = 0
+        FOptions.Button1_Click(Nothing, EventArgs.Empty)
+    End Sub
+
+    <Fact> Public Sub CardStandardsRefuseOrFlag()
+        FOptions.Standards_Tag.Checked = True
+        ClickTool(0)
+        FForm1.ComboBox1.SelectedIndex = 0
+        FForm1.RichTextBox1.Text = "text"
+        Assert.Contains("    Tag" & Chr(13) & "Please correct", Answer(Sub() FForm1.Button1.PerformClick(), "OK"))
+        Assert.True(FForm1.Visible)
+        Assert.Equal(0, Evidence.Rows.Count)
+        FOptions.Standards_Flag.Checked = True
+        Assert.Contains("flagged as incomplete", Answer(Sub() FForm1.Button1.PerformClick(), "OK"))
+        Assert.Equal(1, Evidence.Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Saves a style through the style editor, then runs Main's start again: its scans and
+    ''' preference load run before it reaches the main window, which is already open.
+    ''' </summary>
+    <Fact> Public Sub NewStyleIsWrittenAndScannedAtStart()
+        StyleNewTrue = True
+        FForm6.TextBox4.Text = "Report"
+        FForm6.TextBox1.Text = "<i>[TAG]</i>"
+        FForm6.ScanDates.Checked = True
+        FForm6.DateOutStyle.Text = "d MMM yyyy"
+        FForm6.Button1Click(Nothing, EventArgs.Empty)
+        FOptions.StyleList.Items.Clear()
+        ReDim StyleData(15, 0)
+        Assert.ThrowsAny(Of InvalidOperationException)(Sub() Module1.Main())
+        FSplash.Hide()
+        Dim Index = FOptions.StyleList.Items.IndexOf("Report")
+        Assert.Equal(2, FOptions.StyleList.Items.Count)
+        Assert.Equal(FForm6.ReparseStyleData("<i>[TAG]</i>"), StyleData(5, Index))
+        Assert.Equal("1", StyleData(14, Index))
+        Assert.Equal("d MMM yyyy", StyleData(15, Index))
+        Assert.Equal("Plain", FOptions.StyleList.SelectedItem)
+    End Sub
+End Class

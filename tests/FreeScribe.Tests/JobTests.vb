@@ -266,6 +266,7 @@ Public Class JobTests
         FOptions.Standards_Tag.Checked = True
         FOptions.TopYear.Value = 2049
         FOptions.DateOrder.SelectedIndex = 1
+        FOptions.Evidence_AutoExpand.Checked = True
         FOptions.Button1_Click(Nothing, EventArgs.Empty)
         Assert.Equal("DMY ", DateParsePref)
         FOptions.Standards_Tag.Checked = False
@@ -277,6 +278,10 @@ Public Class JobTests
         Assert.Equal("1950", FOptions.BaseYear.Text)
         Assert.Equal("DMY ", DateParsePref)
         Assert.Equal("Plain", FOptions.StyleList.SelectedItem)
+        Assert.Equal(80, FForm1.TextBox3.Height)
+        FForm1.ToggleExpand()
+        Assert.Equal(20, FForm1.TextBox3.Height)
+        FOptions.Evidence_AutoExpand.Checked = False
         FOptions.Standards_Tag.Checked = False
         FOptions.TopYear.Value = 2029
         FOptions.DateOrder.SelectedIndex = 0

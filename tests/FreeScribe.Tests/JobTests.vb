@@ -122,37 +122,37 @@ Public Class JobTests
         Assert.Equal("Untitled - FreeScribe", FForm3.Text)
     End Sub
 
-    <Fact> Public Sub SavesAndOpensBrfAndRefusesOtherFiles()
-        NewSource("Nuclear Winter", "2004", "Alan Robock")
+    ''' <summary>
+    ''' Enters a card with a source and an author, saves it with Save As, starts a new brief and
+    ''' opens the saved one again; returns the saved file's text.
+    ''' </summary>
+    Private Function Reopened(ByVal Name As String, ByVal SourceDate As String, ByVal Text As String) As String
+        NewSource("Nuclear Winter", SourceDate, "Alan Robock")
         FForm1.TextBox1.Text = "famine"
-        FForm1.RichTextBox1.Text = "Smoke cuts harvests."
+        FForm1.RichTextBox1.Text = Text
         FForm1.Button1.PerformClick()
-        Dim Brief = SavedBrief("Aff.brf")
-        Assert.Equal("Aff - FreeScribe", FForm3.Text)
+        Dim Brief = SavedBrief(Name)
+        Assert.Equal(Path.GetFileNameWithoutExtension(Name) & " - FreeScribe", FForm3.Text)
         FForm3.MenuItem5.PerformClick()
         OpenBrief(Brief)
-        Assert.Equal("Aff - FreeScribe", FForm3.Text)
+        Assert.Equal(Path.GetFileNameWithoutExtension(Name) & " - FreeScribe", FForm3.Text)
+        Assert.Equal("Alan Robock", Authors(1, 1))
+        Return File.ReadAllText(Brief)
+    End Function
+
+    <Fact> Public Sub SavesAndOpensBrfAndRefusesOtherFiles()
+        Reopened("Aff.brf", "2004", "Smoke cuts harvests.")
         Assert.Equal({"1", "famine", "Smoke cuts harvests.", "", "3 - Good", "", "", ""}, Evidence.Rows(0).ItemArray)
         Assert.Equal("Nuclear Winter", Sources(2, 1))
-        Assert.Equal("Alan Robock", Authors(1, 1))
         Assert.StartsWith("Nuclear Winter, , ", FForm1.ComboBox1.Items(2))
         File.WriteAllText(Path.Combine(WorkDir, "notes.brf"), "Not a brief")
         Assert.Contains("not a valid FreeScribe brief", OpenBrief(Path.Combine(WorkDir, "notes.brf")))
     End Sub
 
     <Fact> Public Sub SavesAndOpensXBrief()
-        NewSource("Nuclear Winter", "March 15, 2004", "Alan Robock")
-        FForm1.TextBox1.Text = "famine"
-        FForm1.RichTextBox1.Text = "Smoke, soot & ash."
-        FForm1.Button1.PerformClick()
-        Dim Brief = SavedBrief("Neg.xBrief")
-        Assert.Contains("<EVIDENCE>Smoke%2C+soot+%26+ash.</EVIDENCE>", File.ReadAllText(Brief))
-        FForm3.MenuItem5.PerformClick()
-        OpenBrief(Brief)
-        Assert.Equal("Neg - FreeScribe", FForm3.Text)
+        Assert.Contains("<EVIDENCE>Smoke%2C+soot+%26+ash.</EVIDENCE>", Reopened("Neg.xBrief", "March 15, 2004", "Smoke, soot & ash."))
         Assert.Equal("Smoke, soot & ash.", Evidence.Rows(0).Item(2))
         Assert.Equal("March 15, 2004", Sources(4, 1))
-        Assert.Equal("Alan Robock", Authors(1, 1))
     End Sub
 
     <Fact> Public Sub BriefTreeListsAndOpensBriefs()

@@ -23,7 +23,7 @@ Module Runner
     Private Sub RunAll(ByVal sender As Object, ByVal e As EventArgs)
         Dim Passed, Failed As Integer
         For Each Suite In GetType(Runner).Assembly.GetTypes().Where(Function(t) t.IsPublic)
-            For Each Test In Suite.GetMethods().Where(Function(m) m.GetCustomAttributes(GetType(FactAttribute), False).Any() AndAlso Text.RegularExpressions.Regex.IsMatch(m.Name, Environment.GetEnvironmentVariable("TESTS") & ""))
+            For Each Test In Suite.GetMethods().Where(Function(m) m.GetCustomAttributes(GetType(FactAttribute), False).Any())
                 FOptions.Standards_Tag.Checked = False
                 FOptions.Standards_Source_Name.Checked = False
                 FOptions.Standards_Flag.Checked = False

@@ -444,9 +444,16 @@ Partial Public Class Form3
     End Sub
 
 
+    ''' <summary>
+    ''' Set by ShutDownApp once it has decided to end, just before Application.Exit, which under
+    ''' Mono raises Closing again.
+    ''' </summary>
+    Private Ending As Boolean
+
     Private Sub Form3_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Closing is always cancelled here, so the window never closes by itself; any exit has to
-        ' come from ShutDownApp.
+        ' Closing is cancelled here, so the window never closes by itself; any exit has to come
+        ' from ShutDownApp, and only its Application.Exit lets the window close.
+        If Ending Then Exit Sub
         e.Cancel = True
         ShutDownApp()
     End Sub

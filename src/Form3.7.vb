@@ -80,17 +80,20 @@ Partial Public Class Form3
         If FileModified Then
             rc = MsgBox("File modified. Do you want to save your changes?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Unsaved data")
         Else
+            Ending = True
             Application.Exit()
         End If
         ' rc stays 0 when nothing was modified, so no branch below runs. Cancel leaves the
         ' application running.
         If rc = vbNo Then
+            Ending = True
             Application.Exit()
         End If
         If rc = vbYes Then
             If FileBeenSaved Then
                 SaveFile()
                 FileModified = False
+                Ending = True
                 Application.Exit()
             Else
                 rc = SaveFileDialog1.ShowDialog

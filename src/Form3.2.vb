@@ -48,7 +48,7 @@ Partial Public Class Form3
         Me.ToolBarButton6 = New System.Windows.Forms.ToolBarButton
         Me.ToolBarButton7 = New System.Windows.Forms.ToolBarButton
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
-        Me.DataGrid1 = New System.Windows.Forms.DataGrid
+        Me.DataGrid1 = New EvidenceGrid
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
         Me.SaveFileDialog2 = New System.Windows.Forms.SaveFileDialog
@@ -394,9 +394,13 @@ Partial Public Class Form3
         'Linking data grid to evidence table
         Evidence.DefaultView.AllowNew = False
         ' Mono's DataGrid also fails when the first row comes into an empty bound list, so the
-        ' grid is unbound while that row is added.
+        ' grid is unbound while that row is added; and it repaints no cell whose value changes, so
+        ' it is repainted after each change.
         AddHandler Evidence.RowChanging, Sub(s, ev) If Evidence.Rows.Count = 0 Then DataGrid1.SetDataBinding(Nothing, "")
-        AddHandler Evidence.RowChanged, Sub(s, ev) If DataGrid1.DataSource Is Nothing Then DataGrid1.SetDataBinding(Evidence, "")
+        AddHandler Evidence.RowChanged, Sub(s, ev) If DataGrid1.DataSource Is Nothing Then DataGrid1.SetDataBinding(Evidence, "") Else DataGrid1.Invalidate()
+        ' Mono's DataGrid stops following clicks once the current row is deleted as the last row,
+        ' so the current row moves up first.
+        AddHandler Evidence.RowDeleting, Sub(s, ev) If DataGrid1.CurrentRowIndex > 0 AndAlso DataGrid1.CurrentRowIndex = DataGrid1.BindingContext(Evidence).Count - 1 Then DataGrid1.CurrentRowIndex -= 1
         DataGrid1.SetDataBinding(Evidence, "")
         ' Mono leaves the other windows disabled when a modal dialog hides instead of closing, as
         ' these do, so they are enabled again when one of them hides.
@@ -438,6 +442,9 @@ Partial Public Class Form3
         ' Row colours are taken from the swatches on the options form.
         DataGrid1.TableStyles(0).BackColor = FOptions.BG_Color1.BackColor
         DataGrid1.TableStyles(0).AlternatingBackColor = FOptions.BG_Color2.BackColor
+        ' Mono paints the rows in the grid's own colours, not in the table style's.
+        DataGrid1.BackColor = FOptions.BG_Color1.BackColor
+        DataGrid1.AlternatingBackColor = FOptions.BG_Color2.BackColor
         Me.Text = "Untitled - FreeScribe"
 
 

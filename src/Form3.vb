@@ -58,7 +58,7 @@ Partial Class Form3
         Friend WithEvents MenuItem27 As System.Windows.Forms.MenuItem
         Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
         Friend WithEvents Panel1 As System.Windows.Forms.Panel
-        Friend WithEvents DataGrid1 As System.Windows.Forms.DataGrid
+        Friend WithEvents DataGrid1 As EvidenceGrid
         Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
         Friend WithEvents ToolBar1 As System.Windows.Forms.ToolBar
         Friend WithEvents ToolBarButton1 As System.Windows.Forms.ToolBarButton

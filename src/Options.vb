@@ -85,6 +85,8 @@ Public Class Options
 
         FForm3.DataGrid1.TableStyles.Item(0).BackColor = BG_Color1.BackColor
         FForm3.DataGrid1.TableStyles.Item(0).AlternatingBackColor = BG_Color2.BackColor
+        FForm3.DataGrid1.BackColor = BG_Color1.BackColor
+        FForm3.DataGrid1.AlternatingBackColor = BG_Color2.BackColor
         ' Keeps the three-letter code at the end of the item text plus a space, e.g. "MDY ".
         DateParsePref = Microsoft.VisualBasic.Right(DateOrder.SelectedItem, 3) + " "
 

@@ -216,9 +216,9 @@ Partial Public Class Form3
             ' Must close before the plugin starts, so the plugin reads the finished file.
             FileClose(1)
 
-            ' Filter 1 keeps the plain file; each higher filter index picks the converter at the
-            ' same index in PluginExes.
-            If SaveFileDialog2.FilterIndex > 1 Then
+            ' Filter 1 keeps the plain file; each plugin's filter index picks the converter at the
+            ' same index in PluginExes. "All files", after the last plugin, keeps the plain file.
+            If SaveFileDialog2.FilterIndex > 1 And SaveFileDialog2.FilterIndex <= UBound(PluginExes) Then
                 CurrentDir = CurDir()
                 ' ".\Plugins\" is resolved against the current directory, so it is switched to
                 ' LaunchDir and put back afterwards.

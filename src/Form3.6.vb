@@ -419,7 +419,7 @@ InvalidBrief:
                                 EvidenceBackCode(3) = BetweenTags(FileLine)
                             ElseIf HeieraLevel2 = "IMPACT" Then
                                 EvidenceBackCode(6) = BetweenTags(FileLine)
-                                If Trim(EvidenceBackCode(6)) <> "" And IsImpactPresent(Trim(EvidenceBackCode(6))) Then
+                                If Trim(EvidenceBackCode(6)) <> "" And Not IsImpactPresent(Trim(EvidenceBackCode(6))) Then
                                     FForm1.ComboBox2.Items.Add(EvidenceBackCode(6))
                                 End If
                             ElseIf HeieraLevel2 = "/EVIDENCES" Then

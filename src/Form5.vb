@@ -7,8 +7,8 @@ Public Class Form5
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the text on each call. Words are counted as spaces and carriage returns plus one,
-    ''' so an empty piece counts as one word and double spaces count extra.
+    ''' Rebuilds the text on each call. Words are counted as spaces and line feeds plus one, so an
+    ''' empty piece counts as one word and double spaces count extra.
     ''' </summary>
     Public Sub UpdateStats()
         Dim Words As Integer
@@ -34,7 +34,7 @@ Public Class Form5
             Words = 1
             'count spaces
             For Letter = 1 To Len(Evidence.Rows(Count).Item(2))
-                If InStr(" " & Chr(13), Mid(CStr(Evidence.Rows(Count).Item(2)), Letter, 1)) Then Words = Words + 1
+                If InStr(" " & Chr(10), Mid(CStr(Evidence.Rows(Count).Item(2)), Letter, 1)) Then Words = Words + 1
             Next
             TotalWords = TotalWords + Words
             If Words > MaxWords Then MaxWords = Words

@@ -362,11 +362,10 @@ nextfoo2:
         FileGet(1, sta, , False)
         Dim lt As Integer
         For lt = 0 To FOptions.StyleList.Items.Count - 1
-            ' If the saved name is not in the list, no style is selected and ActivateStyle is not
-            ' called.
+            ' If the saved name is not in the list, no style is selected and ActivateStyle, below, is
+            ' not called.
             If FOptions.StyleList.Items.Item(lt) = sta Then
                 FOptions.StyleList.SelectedIndex = lt
-                FOptions.ActivateStyle()
                 Exit For
             End If
         Next
@@ -422,6 +421,8 @@ nextfoo2:
            
 
         End If
+        ' Activated once DefaultDateFmt is read, since a style that does not re-format dates uses it.
+        If lt < FOptions.StyleList.Items.Count Then FOptions.ActivateStyle()
 
         FileClose(1)
 

@@ -214,8 +214,13 @@ Public Class Form2
             Authors(1, Val(Microsoft.VisualBasic.Right(CheckedListBox1.SelectedItem, 6))) = TextBox9.Text
             Authors(2, Val(Microsoft.VisualBasic.Right(CheckedListBox1.SelectedItem, 6))) = TextBox10.Text
             Authors(3, Val(Microsoft.VisualBasic.Right(CheckedListBox1.SelectedItem, 6))) = TextBox11.Text
-            ' The entry text is rebuilt with the old index rather than a new one.
-            CheckedListBox1.Items(CheckedListBox1.SelectedIndex) = TextBox9.Text & Space(64) & Trim(Str(Val(Microsoft.VisualBasic.Right(CheckedListBox1.SelectedItem, 6))))
+            ' The entry text is rebuilt with the old index rather than a new one. Mono's list drops
+            ' the tick of a replaced entry and sorts it anew, so the tick and the selection follow it.
+            Dim Ticked As Boolean = CheckedListBox1.GetItemChecked(CheckedListBox1.SelectedIndex)
+            Dim Entry As String = TextBox9.Text & Space(64) & Trim(Str(Val(Microsoft.VisualBasic.Right(CheckedListBox1.SelectedItem, 6))))
+            CheckedListBox1.Items(CheckedListBox1.SelectedIndex) = Entry
+            CheckedListBox1.SelectedIndex = CheckedListBox1.Items.IndexOf(Entry)
+            CheckedListBox1.SetItemChecked(CheckedListBox1.SelectedIndex, Ticked)
             FileModified = True
         End If
     End Sub

@@ -115,6 +115,8 @@ Partial Public Class Form3
         FForm1.RichTextBox1.Text = ""
         FForm1.ComboBox2.SelectedIndex = -1
         FForm1.ComboBox3.SelectedIndex = -1
+        ' Under Mono, SelectedIndex -1 leaves the typed text of a combo box that has no items.
+        FForm1.ComboBox3.Text = ""
         FForm1.ComboBox4.SelectedIndex = 2
         EvidenceNewTrue = True
         ' Show is non-modal, so the grid is disabled and its current row cannot change while the
@@ -129,16 +131,19 @@ Partial Public Class Form3
     Public Sub PopupEditEvidence()
         Dim Count As Integer
         ' Column 0 holds "TEXT", "HEAD" or a source number, which is matched against the last six
-        ' characters of each item. With no match, the previous selection stays.
+        ' characters of each source item, from item 2 on. With no match, as for "0" (no source),
+        ' no source is selected.
         If Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "TEXT" Or Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "HEAD" Then
             If Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "TEXT" Then FForm1.ComboBox1.SelectedIndex = 0
             If Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "HEAD" Then FForm1.ComboBox1.SelectedIndex = 1
         Else
-            For Count = 0 To FForm1.ComboBox1.Items.Count - 1
+            FForm1.ComboBox1.SelectedIndex = -1
+            For Count = 2 To FForm1.ComboBox1.Items.Count - 1
                 If Val(Strings.Right(FForm1.ComboBox1.Items(Count), 6)) = Val((Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0))) Then FForm1.ComboBox1.SelectedIndex = Count : Exit For
             Next Count
         End If
 
+        FForm1.ComboBox2.SelectedIndex = -1
         For Count = 0 To FForm1.ComboBox2.Items.Count - 1
             If FForm1.ComboBox2.Items(Count) = Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6) Then FForm1.ComboBox2.SelectedIndex = Count : Exit For
         Next Count

@@ -194,6 +194,8 @@ Partial Public Class Form3
         Dim AuthorCount As Integer
 
         AuthorCount = 0
+        ' With no row highlighted, the current row is copied, as DeleteEvidence then deletes it.
+        Dim NoneSelected As Boolean = Not Enumerable.Range(0, Evidence.Rows.Count).Any(AddressOf DataGrid1.IsSelected)
         ' ReDim without Preserve drops the previous clipboard. Each array then keeps one empty
         ' trailing column, so its item count equals UBound of dimension 2.
         ReDim Clipboard_Ev(UBound(Clipboard_Ev), 0)
@@ -201,7 +203,7 @@ Partial Public Class Form3
         ReDim Clipboard_Author(UBound(Clipboard_Author), 0)
 
         For Count = 0 To Evidence.Rows.Count - 1
-            If DataGrid1.IsSelected(Count) Then
+            If DataGrid1.IsSelected(Count) Or (NoneSelected And Count = DataGrid1.CurrentRowIndex) Then
 
                 Clipboard_Ev(0, UBound(Clipboard_Ev, 2)) = CStr(Evidence.Rows(Count).Item(0))
                 Clipboard_Ev(1, UBound(Clipboard_Ev, 2)) = CStr(Evidence.Rows(Count).Item(1))

@@ -38,9 +38,9 @@ Partial Public Class Form3
             Evidence.Rows(DataGrid1.CurrentRowIndex).Item(7) = Clipboard_Ev(7, TempVar3)
 
             'Add sources
-            If (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) <> "HEAD") And (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) <> "TEXT") Then
+            If (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) <> "HEAD") And (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) <> "TEXT") And Val(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0)) > 0 Then
                 ' Clipboard_Source is indexed one above the Clipboard_Ev column. Rows marked HEAD
-                ' or TEXT carry no source and skip this step.
+                ' or TEXT, and cards with no source ("0"), carry no source and skip this step.
                 TempVar = IsSourcePresent(TempVar3 + 1)
 
                 If TempVar = 0 Then 'Source not present
@@ -116,6 +116,7 @@ Partial Public Class Form3
                     FForm1.ComboBox2.Items.Add(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6))
                 End If
             End If
+            FileModified = True
         Next TempVar3
     End Sub
 

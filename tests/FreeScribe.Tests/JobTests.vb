@@ -37,24 +37,45 @@ Public Class JobTests
         ClickTool(1)
         Assert.Equal("old", FForm1.TextBox1.Text)
         FForm1.TextBox1.Text = "new"
+        FForm1.ComboBox3.Text = "Food"
         Answer(Sub() FForm1.ComboBox2.SelectedIndex = 0, "OK", "Extinction")
         FForm1.Button1.PerformClick()
         Assert.Equal(1, Evidence.Rows.Count)
         Assert.Equal("new", Evidence.Rows(0).Item(1))
         Assert.Equal("Extinction", Evidence.Rows(0).Item(6))
+        ClickTool(0)
+        Assert.Equal("", FForm1.ComboBox3.Text)
+        FForm1.RichTextBox1.Text = "no source"
+        FForm1.Button1.PerformClick()
+        Dim Stored = Evidence.Rows(1).ItemArray
+        FForm3.DataGrid1.CurrentRowIndex = 0
+        ClickTool(1)
+        FForm1.Button2.PerformClick()
+        FForm3.DataGrid1.CurrentRowIndex = 1
+        ClickTool(1)
+        Assert.Equal(-1, FForm1.ComboBox1.SelectedIndex)
+        Assert.Equal(-1, FForm1.ComboBox2.SelectedIndex)
+        FForm1.Button1.PerformClick()
+        Assert.Equal(Stored, Evidence.Rows(1).ItemArray)
     End Sub
 
     <Fact> Public Sub DeletesAndCutsCards()
+        ClickTool(1)
+        ClickTool(2)
+        FForm3.MenuItem13.PerformClick()
+        Assert.False(FForm1.Visible)
         AddCard(0, "a", "one")
         AddCard(0, "b", "two")
         AddCard(0, "c", "three")
+        AddCard(0, "d", "four")
+        FForm3.DataGrid1.CurrentRowIndex = 3
+        Answer(Sub() ClickTool(2), "Yes")
         FForm3.DataGrid1.CurrentRowIndex = 1
         Answer(Sub() ClickTool(2), "No")
         Assert.Equal(3, Evidence.Rows.Count)
         Assert.Contains("""b""?", Answer(Sub() ClickTool(2), "Yes"))
         Assert.Equal({"a", "c"}, Evidence.Rows.Cast(Of Data.DataRow)().Select(Function(r) r.Item(1)))
         FForm3.DataGrid1.CurrentRowIndex = 0
-        FForm3.DataGrid1.Select(0)
         FForm3.MenuItem13.PerformClick()
         Assert.Equal("c", Evidence.Rows(0).Item(1))
         Assert.Equal("one", Clipboard_Ev(2, 0))
@@ -97,15 +118,21 @@ Public Class JobTests
     <Fact> Public Sub AddsSavesAndRemovesAuthor()
         SourceIndependentTrue = True
         FForm2.Show()
-        FForm2.TextBox9.Text = "Alan Robock"
-        FForm2.Button1.PerformClick()
+        For Each Name In {"Alan Robock", "Brian Toon"}
+            FForm2.TextBox9.Text = Name
+            FForm2.Button1.PerformClick()
+        Next
         FForm2.CheckedListBox1.SelectedIndex = 0
+        FForm2.CheckedListBox1.SetItemChecked(0, True)
+        FForm2.TextBox9.Text = "Zed Robock"
         FForm2.TextBox10.Text = "Professor"
         FForm2.Button3.PerformClick()
         Assert.Equal("Professor", Authors(2, 1))
+        Assert.StartsWith("Zed Robock", FForm2.CheckedListBox1.SelectedItem)
+        Assert.Equal({1}, FForm2.CheckedListBox1.CheckedIndices.Cast(Of Integer)())
         FForm2.Button2.PerformClick()
         FForm2.Hide()
-        Assert.Equal(0, FForm2.CheckedListBox1.Items.Count)
+        Assert.Equal(1, FForm2.CheckedListBox1.Items.Count)
         Assert.Equal("", Authors(1, 1))
     End Sub
 
@@ -130,6 +157,7 @@ Public Class JobTests
         NewSource("Nuclear Winter", SourceDate, "Alan Robock")
         FForm1.TextBox1.Text = "famine"
         FForm1.RichTextBox1.Text = Text
+        Answer(Sub() FForm1.ComboBox2.SelectedIndex = 0, "OK", "Extinction")
         FForm1.Button1.PerformClick()
         Dim Brief = SavedBrief(Name)
         Assert.Equal(Path.GetFileNameWithoutExtension(Name) & " - FreeScribe", FForm3.Text)
@@ -142,7 +170,7 @@ Public Class JobTests
 
     <Fact> Public Sub SavesAndOpensBrfAndRefusesOtherFiles()
         Reopened("Aff.brf", "2004", "Smoke cuts harvests.")
-        Assert.Equal({"1", "famine", "Smoke cuts harvests.", "", "3 - Good", "", "", ""}, Evidence.Rows(0).ItemArray)
+        Assert.Equal({"1", "famine", "Smoke cuts harvests.", "", "3 - Good", "", "Extinction", ""}, Evidence.Rows(0).ItemArray)
         Assert.Equal("Nuclear Winter", Sources(2, 1))
         Assert.StartsWith("Nuclear Winter, , ", FForm1.ComboBox1.Items(2))
         File.WriteAllText(Path.Combine(WorkDir, "notes.brf"), "Not a brief")
@@ -153,6 +181,7 @@ Public Class JobTests
         Assert.Contains("<EVIDENCE>Smoke%2C+soot+%26+ash.</EVIDENCE>", Reopened("Neg.xBrief", "March 15, 2004", "Smoke, soot & ash."))
         Assert.Equal("Smoke, soot & ash.", Evidence.Rows(0).Item(2))
         Assert.Equal("March 15, 2004", Sources(4, 1))
+        Assert.Equal({"(new impact)", "Extinction"}, FForm1.ComboBox2.Items.Cast(Of String)())
     End Sub
 
     <Fact> Public Sub BriefTreeListsAndOpensBriefs()
@@ -198,6 +227,8 @@ Public Class JobTests
             Threading.Thread.Sleep(50)
         Next
         Assert.Equal(vbCrLf & vbCrLf & vbCrLf & "ECONOMY" & vbCrLf & vbCrLf & "Famine" & vbCrLf & "Alan Robock and Owen Toon, ""Nuclear Winter"", March 15, 2004" & vbCrLf & "Smoke cuts harvests." & vbCrLf & vbCrLf, File.ReadAllText(Converted))
+        Exported("Any.doc", 3)
+        Assert.True(File.Exists(Path.Combine(WorkDir, "Any.fsx")))
     End Sub
 
     <Fact> Public Sub PastesCardWithSourceAuthorsAndImpact()
@@ -207,15 +238,24 @@ Public Class JobTests
         Answer(Sub() FForm1.ComboBox2.SelectedIndex = 0, "OK", "Extinction")
         FForm1.RichTextBox1.Text = "Smoke cuts harvests."
         FForm1.Button1.PerformClick()
+        ClickTool(0)
+        FForm1.RichTextBox1.Text = "No source"
+        FForm1.Button1.PerformClick()
         FForm3.DataGrid1.CurrentRowIndex = 0
         FForm3.DataGrid1.Select(0)
+        FForm3.DataGrid1.Select(1)
         FForm3.MenuItem14.PerformClick()
         Answer(Sub() FForm3.MenuItem5.PerformClick(), "Yes")
+        FForm3.MenuItem14.PerformClick()
         AddCard(0, "", "Second brief")
         FForm3.DataGrid1.CurrentRowIndex = 0
+        FileModified = False
         FForm3.MenuItem15.PerformClick()
+        Assert.True(FileModified)
         Assert.Equal("Smoke cuts harvests.", Evidence.Rows(0).Item(2))
-        Assert.Equal("Second brief", Evidence.Rows(1).Item(2))
+        Assert.Equal({"0", "", "No source"}, Evidence.Rows(1).ItemArray.Take(3))
+        Assert.Equal("Second brief", Evidence.Rows(2).Item(2))
+        Assert.Equal(1, UBound(Sources, 2))
         Assert.Equal("Nuclear Winter", Sources(2, Val(Evidence.Rows(0).Item(0))))
         Assert.Equal({"Alan Robock", "Owen Toon"}, Split(Sources(9, 1), Chr(1)).Where(Function(a) a <> "").Select(Function(a) Authors(1, Val(a))))
         Assert.Equal(2, FForm2.CheckedListBox1.Items.Count)
@@ -242,6 +282,17 @@ Public Class JobTests
         FFind.Hide()
     End Sub
 
+    ''' <summary>Runs the program again, adds a card and chooses File→Exit, answering No.</summary>
+    <Fact> Public Sub ExitAsksOnceAndEnds()
+        Dim Info As New ProcessStartInfo(Process.GetCurrentProcess().MainModule.FileName, """" & GetType(Runner).Assembly.Location & """ exit") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim Child = Process.Start(Info)
+        Dim Ended = Child.WaitForExit(30000)
+        If Not Ended Then Child.Kill()
+        Assert.True(Ended)
+        Assert.Equal(0, Child.ExitCode)
+        Assert.Equal("Unsaved data: File modified. Do you want to save your changes?" & vbLf, Child.StandardOutput.ReadToEnd())
+    End Sub
+
     <Fact> Public Sub AboutShowsVersion()
         FAbout.Show()
         Assert.Equal("Version Alpha 0.5", FAbout.Label2.Text)
@@ -251,11 +302,11 @@ Public Class JobTests
 
     <Fact> Public Sub StatisticsCountCardsAndWords()
         AddCard(0, "", "one two three")
-        AddCard(0, "", "four")
+        AddCard(0, "", "four" & vbLf & "five")
         Answer(Sub() FForm3.MenuItem24.PerformClick(), "Close")
         Dim Stats As String = GetType(Form5).GetField("TextBox1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(FForm5).Text
         Assert.Contains("You have 2 pieces of evidence", Stats)
-        Assert.Contains("shortest piece of evidence is 1 words, while the longest is 3 words", Stats)
+        Assert.Contains("shortest piece of evidence is 2 words, while the longest is 3 words", Stats)
     End Sub
 
     <Fact> Public Sub UnfinishedFeaturesSayNotQuiteDone()
@@ -267,12 +318,18 @@ Public Class JobTests
         FOptions.TopYear.Value = 2049
         FOptions.DateOrder.SelectedIndex = 1
         FOptions.Evidence_AutoExpand.Checked = True
+        FOptions.BG_Color2.BackColor = Drawing.Color.LightYellow
+        FOptions.DefaultDateFmt.Text = "d MMM yyyy"
+        StyleData(14, 0) = "0"
         FOptions.Button1_Click(Nothing, EventArgs.Empty)
         Assert.Equal("DMY ", DateParsePref)
+        Assert.Equal(Drawing.Color.LightYellow.ToArgb(), FForm3.DataGrid1.AlternatingBackColor.ToArgb())
         FOptions.Standards_Tag.Checked = False
         FOptions.TopYear.Value = 2029
         FOptions.DateOrder.SelectedIndex = 0
+        FOptions.DefaultDateFmt.Text = ""
         LoadPrefs()
+        Assert.Equal("d MMM yyyy", DateStyle)
         Assert.True(FOptions.Standards_Tag.Checked)
         Assert.Equal(2049D, FOptions.TopYear.Value)
         Assert.Equal("1950", FOptions.BaseYear.Text)
@@ -285,7 +342,11 @@ Public Class JobTests
         FOptions.Standards_Tag.Checked = False
         FOptions.TopYear.Value = 2029
         FOptions.DateOrder.SelectedIndex = 0
+        FOptions.BG_Color2.BackColor = Drawing.Color.WhiteSmoke
+        FOptions.DefaultDateFmt.Text = "MMMM d, yyyy"
+        StyleData(14, 0) = "1"
         FOptions.Button1_Click(Nothing, EventArgs.Empty)
+        FOptions.ActivateStyle()
     End Sub
 
     <Fact> Public Sub CardStandardsRefuseOrFlag()

@@ -1,11 +1,12 @@
 ''' <summary>
 ''' Starts the program as Module1.Main does, from a work folder holding copies of FreeScribe.ini,
-''' Styles and Plugins, and runs every Fact on the main window's thread once the window is shown.
+''' Styles and Plugins, and runs every Fact on the main window's thread once the window is shown;
+''' started with "exit", it adds a card and leaves through File→Exit instead.
 ''' </summary>
 Module Runner
     Public WorkDir As String = Path.Combine(Path.GetTempPath(), "FreeScribe.Tests." & Process.GetCurrentProcess().Id)
 
-    Sub Main()
+    Sub Main(ByVal Args() As String)
         Dim Built As String = AppDomain.CurrentDomain.BaseDirectory
         Directory.CreateDirectory(WorkDir)
         File.Copy(Path.Combine(Built, "FreeScribe.ini"), Path.Combine(WorkDir, "FreeScribe.ini"))
@@ -16,8 +17,18 @@ Module Runner
             Next
         Next
         ChDir(WorkDir)
-        AddHandler FForm3.Shown, AddressOf RunAll
+        If Args.Contains("exit") Then
+            AddHandler FForm3.Shown, Sub() FForm3.BeginInvoke(New MethodInvoker(AddressOf AddCardAndExit))
+        Else
+            AddHandler FForm3.Shown, AddressOf RunAll
+        End If
         Module1.Main()
+    End Sub
+
+    ''' <summary>Adds a card and chooses File→Exit, answering No; prints what was asked.</summary>
+    Private Sub AddCardAndExit()
+        AddCard(0, "", "Unsaved")
+        Console.WriteLine(Answer(Sub() FForm3.MenuItem2.PerformClick(), "No"))
     End Sub
 
     Private Sub RunAll(ByVal sender As Object, ByVal e As EventArgs)

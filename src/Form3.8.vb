@@ -240,13 +240,14 @@ Partial Public Class Form3
         If SomethingDeleted = True Then
             For TempVar = 0 To UBound(TempArray) - 1
                 Evidence.Rows(TempArray(TempVar)).Delete()
-                ' Indices were collected in ascending order, so each deletion lowers the stored
-                ' index of every later selected row by one.
+                ' Accepted at once, so the row leaves the table even when it was saved or loaded
+                ' before. Indices were collected in ascending order, so each deletion lowers the
+                ' stored index of every later selected row by one.
+                Evidence.AcceptChanges()
                 For TempVar2 = TempVar + 1 To UBound(TempArray) - 1
                     TempArray(TempVar2) -= 1
                 Next
             Next
-            Evidence.AcceptChanges()
             FileModified = True
         Else
             If AskBefore Then

@@ -75,10 +75,15 @@ Public Class JobTests
         Assert.Equal(3, Evidence.Rows.Count)
         Assert.Contains("""b""?", Answer(Sub() ClickTool(2), "Yes"))
         Assert.Equal({"a", "c"}, Evidence.Rows.Cast(Of Data.DataRow)().Select(Function(r) r.Item(1)))
+        AddCard(0, "e", "five")
+        FForm3.DataGrid1.Select(0)
+        FForm3.DataGrid1.Select(2)
+        Answer(Sub() ClickTool(2), "Yes")
+        Assert.Equal("c", Evidence.Rows(0).Item(1))
         FForm3.DataGrid1.CurrentRowIndex = 0
         FForm3.MenuItem13.PerformClick()
-        Assert.Equal("c", Evidence.Rows(0).Item(1))
-        Assert.Equal("one", Clipboard_Ev(2, 0))
+        Assert.Equal(0, Evidence.Rows.Count)
+        Assert.Equal("three", Clipboard_Ev(2, 0))
     End Sub
 
     <Fact> Public Sub MovesCardUpAndDown()

@@ -11,139 +11,143 @@ Partial Public Class Form3
 		' Every PrintLine and FileClose below uses file number 1. Output mode replaces any
 		' existing file.
 		FileOpen(1, SaveFileDialog1.FileName, OpenMode.Output)
+		' Closed in Finally, so a write that throws still frees file number 1.
+		Try
 		
-		PrintLine(1, "<xBrief>")
-		PrintLine(1, "  <Metadata ID=""0"">")
-		PrintLine(1, "    <Version>1.5</Version>")
-		PrintLine(1, "    <FormalName>" & BriefName & "</FormalName>")
-		PrintLine(1, "    <Author></Author>")
-		PrintLine(1, "    <Club></Club>")
-		PrintLine(1, "    <Region>0</Region>")
-		PrintLine(1, "    <IsAff>")
-		PrintLine(1, "    </IsAff>")
-		PrintLine(1, "    <Comments>")
-		PrintLine(1, "    </Comments>")
-		PrintLine(1, "    <IsCopyrighted>False</IsCopyrighted>")
-		PrintLine(1, "    <ExportDOC>")
-		PrintLine(1, "    </ExportDOC>")
-		PrintLine(1, "    <ExportPDF>")
-		PrintLine(1, "    </ExportPDF>")
-		PrintLine(1, "    <CreatorID>3817693751</CreatorID>")
-		PrintLine(1, "    <IsReadOnly>")
-		PrintLine(1, "    </IsReadOnly>")
-		PrintLine(1, "    <a>")
-		PrintLine(1, "    </a>")
-		PrintLine(1, "  </Metadata>")
+			PrintLine(1, "<xBrief>")
+			PrintLine(1, "  <Metadata ID=""0"">")
+			PrintLine(1, "    <Version>1.5</Version>")
+			PrintLine(1, "    <FormalName>" & SecurityElement.Escape(BriefName) & "</FormalName>")
+			PrintLine(1, "    <Author></Author>")
+			PrintLine(1, "    <Club></Club>")
+			PrintLine(1, "    <Region>0</Region>")
+			PrintLine(1, "    <IsAff>")
+			PrintLine(1, "    </IsAff>")
+			PrintLine(1, "    <Comments>")
+			PrintLine(1, "    </Comments>")
+			PrintLine(1, "    <IsCopyrighted>False</IsCopyrighted>")
+			PrintLine(1, "    <ExportDOC>")
+			PrintLine(1, "    </ExportDOC>")
+			PrintLine(1, "    <ExportPDF>")
+			PrintLine(1, "    </ExportPDF>")
+			PrintLine(1, "    <CreatorID>3817693751</CreatorID>")
+			PrintLine(1, "    <IsReadOnly>")
+			PrintLine(1, "    </IsReadOnly>")
+			PrintLine(1, "    <a>")
+			PrintLine(1, "    </a>")
+			PrintLine(1, "  </Metadata>")
 		
-		'SOURCES
-		PrintLine(1, "  <Data>")
-		PrintLine(1, "    <NewDataSet>")
-		' Sources columns start at 1, and each ID is the column index minus one, so the first
-		' source is written as ID 0.
-		For RowIdx = 1 To UBound(Sources, 2)
-			PrintLine(1, "      <Sources>")
-			PrintLine(1, "        <ID>" & Trim(Str(RowIdx - 1)) & "</ID>")
+			'SOURCES
+			PrintLine(1, "  <Data>")
+			PrintLine(1, "    <NewDataSet>")
+			' Sources columns start at 1, and each ID is the column index minus one, so the first
+			' source is written as ID 0.
+			For RowIdx = 1 To UBound(Sources, 2)
+				PrintLine(1, "      <Sources>")
+				PrintLine(1, "        <ID>" & Trim(Str(RowIdx - 1)) & "</ID>")
 			
-			' A "1" in row 3 selects the single plain-text form. Any other value writes the
-			' separate fields.
-			If Sources(3, RowIdx) = "1" Then 'SOURCE_PLAINTEXT
-				PrintLine(1, "        <SOURCE_TYPE>PLAINTEXT</SOURCE_TYPE>")
-				PrintLine(1, "        <SOURCE_PLAINTEXT>" & ParseESEv_Out(Sources(8, RowIdx)) & "</SOURCE_PLAINTEXT>")
-			Else
-				'FIELDS
-				PrintLine(1, "        <SOURCE_TYPE>FIELDS</SOURCE_TYPE>")
-				' An empty title gives "(unknown)" as the name but an empty SOURCE_TITLE element.
-				If Trim(Sources(2, RowIdx)) <> "" Then 'title
-					PrintLine(1, "        <SOURCE_NAME>" & Sources(2, RowIdx) & "</SOURCE_NAME>")
+				' A "1" in row 3 selects the single plain-text form. Any other value writes the
+				' separate fields.
+				If Sources(3, RowIdx) = "1" Then 'SOURCE_PLAINTEXT
+					PrintLine(1, "        <SOURCE_TYPE>PLAINTEXT</SOURCE_TYPE>")
+					PrintLine(1, "        <SOURCE_PLAINTEXT>" & ParseESEv_Out(Sources(8, RowIdx)) & "</SOURCE_PLAINTEXT>")
 				Else
-					PrintLine(1, "        <SOURCE_NAME>(unknown)</SOURCE_NAME>")
-				End If
+					'FIELDS
+					PrintLine(1, "        <SOURCE_TYPE>FIELDS</SOURCE_TYPE>")
+					' An empty title gives "(unknown)" as the name but an empty SOURCE_TITLE element.
+					If Trim(Sources(2, RowIdx)) <> "" Then 'title
+						PrintLine(1, "        <SOURCE_NAME>" & SecurityElement.Escape(Sources(2, RowIdx)) & "</SOURCE_NAME>")
+					Else
+						PrintLine(1, "        <SOURCE_NAME>(unknown)</SOURCE_NAME>")
+					End If
 				
-				If Trim(Sources(1, RowIdx)) <> "" Then 'URL
-					PrintLine(1, "        <SOURCE_URL>" & ParseESEv_Out(Sources(1, RowIdx)) & "</SOURCE_URL>")
-				Else
-					PrintLine(1, "        <SOURCE_URL />")
-				End If
-				If Trim(Sources(2, RowIdx)) <> "" Then 'title
-					PrintLine(1, "        <SOURCE_TITLE>" & Sources(2, RowIdx) & "</SOURCE_TITLE>")
-				Else
-					PrintLine(1, "        <SOURCE_TITLE />")
-				End If
-				PrintLine(1, "        <SOURCE_SUBTITLE />")
-				PrintLine(1, "        <SOURCE_DATE>" & ParseESDate_Out(Sources(4, RowIdx)) & "</SOURCE_DATE>")
+					If Trim(Sources(1, RowIdx)) <> "" Then 'URL
+						PrintLine(1, "        <SOURCE_URL>" & ParseESEv_Out(Sources(1, RowIdx)) & "</SOURCE_URL>")
+					Else
+						PrintLine(1, "        <SOURCE_URL />")
+					End If
+					If Trim(Sources(2, RowIdx)) <> "" Then 'title
+						PrintLine(1, "        <SOURCE_TITLE>" & SecurityElement.Escape(Sources(2, RowIdx)) & "</SOURCE_TITLE>")
+					Else
+						PrintLine(1, "        <SOURCE_TITLE />")
+					End If
+					PrintLine(1, "        <SOURCE_SUBTITLE />")
+					PrintLine(1, "        <SOURCE_DATE>" & ParseESDate_Out(Sources(4, RowIdx)) & "</SOURCE_DATE>")
 				
-				' Format Authors To Output XML
-				OutString = ""
-				Export_FormatAuthors((Sources(9, RowIdx)))
-				OutString = ParseESEv_Out(OutString)
+					' Format Authors To Output XML
+					OutString = ""
+					Export_FormatAuthors((Sources(9, RowIdx)))
+					OutString = ParseESEv_Out(OutString)
 				
-				If Trim(OutString) <> "" Then 'Credentials
-					PrintLine(1, "        <SOURCE_CREDENTIALS>" & Trim(OutString) & "</SOURCE_CREDENTIALS>")
-				Else
-					PrintLine(1, "        <SOURCE_CREDENTIALS />")
-				End If
+					If Trim(OutString) <> "" Then 'Credentials
+						PrintLine(1, "        <SOURCE_CREDENTIALS>" & Trim(OutString) & "</SOURCE_CREDENTIALS>")
+					Else
+						PrintLine(1, "        <SOURCE_CREDENTIALS />")
+					End If
 				
-				If Trim(Sources(6, RowIdx)) <> "" Then 'publication
-					PrintLine(1, "        <SOURCE_PUBLICATION>" & Sources(6, RowIdx) & "</SOURCE_PUBLICATION>")
-				Else
-					PrintLine(1, "        <SOURCE_PUBLICATION />")
+					If Trim(Sources(6, RowIdx)) <> "" Then 'publication
+						PrintLine(1, "        <SOURCE_PUBLICATION>" & SecurityElement.Escape(Sources(6, RowIdx)) & "</SOURCE_PUBLICATION>")
+					Else
+						PrintLine(1, "        <SOURCE_PUBLICATION />")
+					End If
+					PrintLine(1, "        <SOURCE_PAGE />")
+					If Trim(Sources(7, RowIdx)) <> "" Then
+						PrintLine(1, "        <SOURCE_ID>" & SecurityElement.Escape(Sources(7, RowIdx)) & "</SOURCE_ID>")
+					Else
+						PrintLine(1, "        <SOURCE_ID />")
+					End If
+					PrintLine(1, "        <SOURCE_ACCESSED />")
+					PrintLine(1, "        <SOURCE_PLAINTEXT />")
+					PrintLine(1, "        <SOURCE_RTF />")
 				End If
-				PrintLine(1, "        <SOURCE_PAGE />")
-				If Trim(Sources(7, RowIdx)) <> "" Then
-					PrintLine(1, "        <SOURCE_ID>" & Sources(7, RowIdx) & "</SOURCE_ID>")
+				PrintLine(1, "        <COPYRIGHT>Generated by FreeScribe</COPYRIGHT>")
+				PrintLine(1, "      </Sources>")
+			Next 
+		
+			'EVIDENCES
+			For RowIdx = 0 To Evidence.Rows.Count - 1
+				' Rows whose first cell is HEAD or TEXT produce no Evidences element.
+				If Evidence.Rows(RowIdx).Item(0) = "HEAD" Or Evidence.Rows(RowIdx).Item(0) = "TEXT" Then GoTo NextEvi
+				PrintLine(1, "      <Evidences>")
+				If Trim(Str(Val(Evidence.Rows(RowIdx).Item(0)) - 1)) <> "" Then
+					' The first cell minus one gives the zero-based number used for source IDs above.
+					' For example, "3" becomes SOURCE_ID 2.
+					PrintLine(1, "        <SOURCE_ID>" & Trim(Str(Val(Evidence.Rows(RowIdx).Item(0)) - 1)) & "</SOURCE_ID>")
 				Else
 					PrintLine(1, "        <SOURCE_ID />")
 				End If
-				PrintLine(1, "        <SOURCE_ACCESSED />")
-				PrintLine(1, "        <SOURCE_PLAINTEXT />")
-				PrintLine(1, "        <SOURCE_RTF />")
-			End If
-			PrintLine(1, "        <COPYRIGHT>Generated by FreeScribe</COPYRIGHT>")
-			PrintLine(1, "      </Sources>")
-		Next 
-		
-		'EVIDENCES
-		For RowIdx = 0 To Evidence.Rows.Count - 1
-			' Rows whose first cell is HEAD or TEXT produce no Evidences element.
-			If Evidence.Rows(RowIdx).Item(0) = "HEAD" Or Evidence.Rows(RowIdx).Item(0) = "TEXT" Then GoTo NextEvi
-			PrintLine(1, "      <Evidences>")
-			If Trim(Str(Val(Evidence.Rows(RowIdx).Item(0) - 1))) <> "" Then
-				' The first cell minus one gives the zero-based number used for source IDs above.
-				' For example, "3" becomes SOURCE_ID 2.
-				PrintLine(1, "        <SOURCE_ID>" & Trim(Str(Val(Evidence.Rows(RowIdx).Item(0) - 1))) & "</SOURCE_ID>")
-			Else
-				PrintLine(1, "        <SOURCE_ID />")
-			End If
-			If Evidence.Rows(RowIdx).Item(1) <> "" Then
-				PrintLine(1, "        <TAG>" + Evidence.Rows(RowIdx).Item(1) + "</TAG>")
-			Else
-				PrintLine(1, "        <TAG />")
-			End If
-			TextString = ParseESEv_Out(Evidence.Rows(RowIdx).Item(2))
-			If (TextString <> "") Then
-				PrintLine(1, "        <EVIDENCE>" & TextString & "</EVIDENCE>")
-			Else
-				PrintLine(1, "        <EVIDENCE />")
-			End If
-			If Evidence.Rows(RowIdx).Item(6) <> "" Then
-				PrintLine(1, "        <IMPACT>" + Evidence.Rows(RowIdx).Item(6) + "</IMPACT>")
-			Else
-				PrintLine(1, "        <IMPACT />")
-			End If
-			If Evidence.Rows(RowIdx).Item(3) <> "" Then
-				PrintLine(1, "        <CATEGORY>" + Evidence.Rows(RowIdx).Item(3) + "</CATEGORY>")
-			Else
-				PrintLine(1, "        <CATEGORY />")
-			End If
-			PrintLine(1, "        <COPYRIGHT>Generated by FreeScribe</COPYRIGHT>")
-			PrintLine(1, "      </Evidences>")
+				If Evidence.Rows(RowIdx).Item(1) <> "" Then
+					PrintLine(1, "        <TAG>" + SecurityElement.Escape(Evidence.Rows(RowIdx).Item(1)) + "</TAG>")
+				Else
+					PrintLine(1, "        <TAG />")
+				End If
+				TextString = ParseESEv_Out(Evidence.Rows(RowIdx).Item(2))
+				If (TextString <> "") Then
+					PrintLine(1, "        <EVIDENCE>" & TextString & "</EVIDENCE>")
+				Else
+					PrintLine(1, "        <EVIDENCE />")
+				End If
+				If Evidence.Rows(RowIdx).Item(6) <> "" Then
+					PrintLine(1, "        <IMPACT>" + SecurityElement.Escape(Evidence.Rows(RowIdx).Item(6)) + "</IMPACT>")
+				Else
+					PrintLine(1, "        <IMPACT />")
+				End If
+				If Evidence.Rows(RowIdx).Item(3) <> "" Then
+					PrintLine(1, "        <CATEGORY>" + SecurityElement.Escape(Evidence.Rows(RowIdx).Item(3)) + "</CATEGORY>")
+				Else
+					PrintLine(1, "        <CATEGORY />")
+				End If
+				PrintLine(1, "        <COPYRIGHT>Generated by FreeScribe</COPYRIGHT>")
+				PrintLine(1, "      </Evidences>")
 NextEvi: 
-		Next 
-		PrintLine(1, "    </NewDataSet>")
-		PrintLine(1, "  </Data>")
-		PrintLine(1, "</xBrief>")
+			Next 
+			PrintLine(1, "    </NewDataSet>")
+			PrintLine(1, "  </Data>")
+			PrintLine(1, "</xBrief>")
 		
-		FileClose(1)
+		Finally
+			FileClose(1)
+		End Try
 		
 		' These flags are only set once every line has been written and the file closed. If a
 		' write throws, they keep their old values.

@@ -37,12 +37,10 @@ Partial Public Class Form3
             End If
         End If
 
-        ' Later saves go to the file that was opened.
-        SaveFileDialog1.FileName = OpenFileDialog1.FileName
         ' More than seven characters means a name must come before ".XBRIEF".
         If Len(OpenFileDialog1.FileName) > 7 Then
             If UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 7)) = ".XBRIEF" Then
-                BriefName = Dir(SaveFileDialog1.FileName)
+                BriefName = Dir(OpenFileDialog1.FileName)
                 ' Removes the seven-character extension from the display name.
                 BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 7)
                 Call Load_xBrief()
@@ -52,7 +50,7 @@ Partial Public Class Form3
 
         'Check that file even starts with FSB, and read the version
         FileOpen(1, OpenFileDialog1.FileName, OpenMode.Binary)
-        BriefName = Dir(SaveFileDialog1.FileName)
+        BriefName = Dir(OpenFileDialog1.FileName)
         ' Removes the last four characters of the file name from the display name.
         BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 4)
         Dim temp63 As String
@@ -64,6 +62,8 @@ Partial Public Class Form3
             FileClose(1)
             Exit Sub
         End If
+        ' Later saves go to the file that was opened, once it is known to be a brief.
+        SaveFileDialog1.FileName = OpenFileDialog1.FileName
         FileGet(1, FileVersion)
         ' Only older files trigger the notice, and only when the option is on; loading continues
         ' either way.
@@ -279,6 +279,8 @@ Partial Public Class Form3
 InvalidBrief:
         MsgBox("The file you selected is not a valid FreeScribe brief, or is corrupted.", vbExclamation, "Error")
         FileClose(1)
+        ' The brief is now partly replaced, so the next save asks where to go.
+        FileBeenSaved = False
     End Sub
 
     ''' <summary>
@@ -306,6 +308,7 @@ InvalidBrief:
             FileClose(1)
             Exit Sub
         End If
+        SaveFileDialog1.FileName = OpenFileDialog1.FileName
 
         'Prepare lists
         FForm1.ComboBox1.Items.Clear()
@@ -330,15 +333,18 @@ InvalidBrief:
             If GlobalFileType = "METADATA" Then
                 ' Metadata is skipped up to its closing tag.
                 Do Until WhatXMLTag(FileLine) = "/METADATA"
+                    If EOF(1) Then GoTo CutShort
                     FileLine = LineInput(1)
                 Loop
             ElseIf GlobalFileType = "DATA" Then
                 Do Until WhatXMLTag(FileLine) = "/DATA"
 
+                    If EOF(1) Then GoTo CutShort
                     FileLine = LineInput(1)
                     HeieraLevel1 = WhatXMLTag(FileLine)
                     If HeieraLevel1 = "SOURCES" Then
                         Do Until WhatXMLTag(FileLine) = "/SOURCES"
+                            If EOF(1) Then GoTo CutShort
                             FileLine = LineInput(1)
                             HeieraLevel2 = WhatXMLTag(FileLine)
                             If HeieraLevel2 = "ID" Then
@@ -350,12 +356,14 @@ InvalidBrief:
                                 If IdValue < 0 OrElse IdValue > LOF(1) Then
                                     MsgBox("The file you selected is not a valid Evidence Scribe brief, or is corrupted.", vbExclamation, "Error")
                                     FileClose(1)
+                                    FileBeenSaved = False
                                     Exit Sub
                                 End If
                                 source_index = IdValue
                                 ' ReDim Preserve may only change the last dimension, which is why
-                                ' sources are indexed by the second subscript.
-                                ReDim Preserve Sources(UBound(Sources), source_index)
+                                ' sources are indexed by the second subscript. A lower ID than one
+                                ' already read never shrinks the array.
+                                ReDim Preserve Sources(UBound(Sources), Math.Max(source_index, UBound(Sources, 2)))
                             ElseIf HeieraLevel2 = "SOURCE_TYPE" Then
                                 Temp_Source_Type = BetweenTags(FileLine)
                                 If Temp_Source_Type = "FIELDS" Then
@@ -370,17 +378,17 @@ InvalidBrief:
                             ElseIf HeieraLevel2 = "SOURCE_NAME" Then
                                 ' The display name goes only into the list; it is not kept in
                                 ' Sources.
-                                FForm1.ComboBox1.Items.Add(BetweenTags(FileLine) & Space(128) & Trim(Str(source_index)))
+                                FForm1.ComboBox1.Items.Add(WebUtility.HtmlDecode(BetweenTags(FileLine)) & Space(128) & Trim(Str(source_index)))
                             ElseIf HeieraLevel2 = "SOURCE_URL" Then
                                 Sources(1, source_index) = ParseESEv_In(BetweenTags(FileLine))
                             ElseIf HeieraLevel2 = "SOURCE_TITLE" Then
-                                Sources(2, source_index) = BetweenTags(FileLine)
+                                Sources(2, source_index) = WebUtility.HtmlDecode(BetweenTags(FileLine))
                             ElseIf HeieraLevel2 = "SOURCE_DATE" Then
                                 Sources(4, source_index) = ParseESDate_In(BetweenTags(FileLine))
                             ElseIf HeieraLevel2 = "SOURCE_PUBLICATION" Then
-                                Sources(6, source_index) = BetweenTags(FileLine)
+                                Sources(6, source_index) = WebUtility.HtmlDecode(BetweenTags(FileLine))
                             ElseIf HeieraLevel2 = "SOURCE_ID" Then
-                                Sources(7, source_index) = BetweenTags(FileLine)
+                                Sources(7, source_index) = WebUtility.HtmlDecode(BetweenTags(FileLine))
                             ElseIf HeieraLevel2 = "SOURCE_CREDENTIALS" Then
                                 Dim LoadingTempString As String = ParseESEv_In(BetweenTags(FileLine))
                                 If Trim(LoadingTempString) <> "" Then
@@ -404,21 +412,25 @@ InvalidBrief:
                         Loop
 
                     ElseIf HeieraLevel1 = "EVIDENCES" Then
+                        ' Each card starts blank, so a field it omits does not keep the last
+                        ' card's value.
+                        ReDim EvidenceBackCode(UBound(EvidenceBackCode))
                         Do Until WhatXMLTag(FileLine) = "/EVIDENCES"
+                            If EOF(1) Then GoTo CutShort
                             FileLine = LineInput(1)
                             HeieraLevel2 = WhatXMLTag(FileLine)
                             If HeieraLevel2 = "SOURCE_ID" Then
                                 ' Shifted by one like the source IDs, so the card points at the
                                 ' same array slot.
-                                EvidenceBackCode(0) = Trim(Str(Val(BetweenTags(FileLine) + 1)))
+                                EvidenceBackCode(0) = Trim(Str(Val(BetweenTags(FileLine)) + 1))
                             ElseIf HeieraLevel2 = "TAG" Then
-                                EvidenceBackCode(1) = BetweenTags(FileLine)
+                                EvidenceBackCode(1) = WebUtility.HtmlDecode(BetweenTags(FileLine))
                             ElseIf HeieraLevel2 = "EVIDENCE" Then
                                 EvidenceBackCode(2) = ParseESEv_In(BetweenTags(FileLine))
                             ElseIf HeieraLevel2 = "CATEGORY" Then
-                                EvidenceBackCode(3) = BetweenTags(FileLine)
+                                EvidenceBackCode(3) = WebUtility.HtmlDecode(BetweenTags(FileLine))
                             ElseIf HeieraLevel2 = "IMPACT" Then
-                                EvidenceBackCode(6) = BetweenTags(FileLine)
+                                EvidenceBackCode(6) = WebUtility.HtmlDecode(BetweenTags(FileLine))
                                 If Trim(EvidenceBackCode(6)) <> "" And Not IsImpactPresent(Trim(EvidenceBackCode(6))) Then
                                     FForm1.ComboBox2.Items.Add(EvidenceBackCode(6))
                                 End If
@@ -454,6 +466,14 @@ InvalidBrief:
         FileModified = False
         FileBeenSaved = True
         Me.Text = BriefName & " - FreeScribe"
+        Exit Sub
+
+' A brief that ends before its closing tags ends here, so file number 1 is closed and the next
+' save asks where to go.
+CutShort:
+        MsgBox("The file you selected is not a valid Evidence Scribe brief, or is corrupted.", vbExclamation, "Error")
+        FileClose(1)
+        FileBeenSaved = False
     End Sub
 
     ''' <summary>

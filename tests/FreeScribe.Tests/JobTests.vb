@@ -180,6 +180,9 @@ Public Class JobTests
         Assert.StartsWith("Nuclear Winter, , ", FForm1.ComboBox1.Items(2))
         File.WriteAllText(Path.Combine(WorkDir, "notes.brf"), "Not a brief")
         Assert.Contains("not a valid FreeScribe brief", OpenBrief(Path.Combine(WorkDir, "notes.brf")))
+        ' Save still goes to the brief that is open, not to the refused file.
+        FForm3.MenuItem6.PerformClick()
+        Assert.Equal("Not a brief", File.ReadAllText(Path.Combine(WorkDir, "notes.brf")))
     End Sub
 
     <Fact> Public Sub SavesAndOpensXBrief()
@@ -187,6 +190,24 @@ Public Class JobTests
         Assert.Equal("Smoke, soot & ash.", Evidence.Rows(0).Item(2))
         Assert.Equal("March 15, 2004", Sources(4, 1))
         Assert.Equal({"(new impact)", "Extinction"}, FForm1.ComboBox2.Items.Cast(Of String)())
+        ' Opened after a .brf, the card has nothing in the fields an .xBrief does not hold, and
+        ' "&" and angle brackets in the title, tag and category come back as they were.
+        Dim XBrief = Path.Combine(WorkDir, "Neg.xBrief")
+        Sources(2, 1) = "Cats & Dogs <Inc>"
+        Evidence.Rows(0).Item(1) = "Cats <and> dogs & more"
+        Evidence.Rows(0).Item(3) = "Pets & Co"
+        Evidence.Rows(0).Item(4) = "1 - Poor"
+        FForm3.MenuItem6.PerformClick()
+        Assert.Contains("<TAG>Cats &lt;and&gt; dogs &amp; more</TAG>", File.ReadAllText(XBrief))
+        OpenBrief(SavedBrief("Neg.brf"))
+        OpenBrief(XBrief)
+        Assert.Equal({"1", "Cats <and> dogs & more", "Smoke, soot & ash.", "Pets & Co", "", "", "Extinction", ""}, Evidence.Rows(0).ItemArray)
+        Assert.Equal("Cats & Dogs <Inc>", Sources(2, 1))
+        Assert.StartsWith("Cats & Dogs <Inc>" & Space(128), FForm1.ComboBox1.Items(2))
+        ' A card with an empty source ID opens with the first source.
+        File.WriteAllText(XBrief, File.ReadAllText(XBrief).Replace("<SOURCE_ID>0</SOURCE_ID>", "<SOURCE_ID />"))
+        OpenBrief(XBrief)
+        Assert.Equal("1", Evidence.Rows(0).Item(0))
     End Sub
 
     <Fact> Public Sub BriefTreeListsAndOpensBriefs()

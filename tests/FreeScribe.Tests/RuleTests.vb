@@ -68,5 +68,9 @@ Public Class RuleTests
         ' of its text, so the text's length runs past the end of the file.
         File.WriteAllBytes(Brief, Bytes.Take(Bytes.Length - 31).ToArray())
         Assert.Contains("not a valid FreeScribe brief", OpenBrief(Brief))
+        ' An .xBrief that ends inside a card is refused as well, and leaves no file open.
+        File.WriteAllText(Path.Combine(WorkDir, "Cut.xBrief"), "<xBrief>" & vbCrLf & "  <Data>" & vbCrLf & "    <NewDataSet>" & vbCrLf & "      <Evidences>" & vbCrLf & "        <TAG>a</TAG>" & vbCrLf)
+        Assert.Contains("not a valid Evidence Scribe brief", OpenBrief(Path.Combine(WorkDir, "Cut.xBrief")))
+        Assert.Contains("not a valid FreeScribe brief", OpenBrief(Brief))
     End Sub
 End Class

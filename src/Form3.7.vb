@@ -99,6 +99,8 @@ Partial Public Class Form3
                 rc = SaveFileDialog1.ShowDialog
                 If rc = vbOK Then
                     SaveFile()
+                    Ending = True
+                    Application.Exit()
                 End If
             End If
         End If

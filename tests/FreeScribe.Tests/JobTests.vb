@@ -308,15 +308,22 @@ Public Class JobTests
         FFind.Hide()
     End Sub
 
-    ''' <summary>Runs the program again, adds a card and chooses File→Exit, answering No.</summary>
+    ''' <summary>
+    ''' Runs the program again, adds a card and chooses File→Exit, answering No; then once more,
+    ''' answering Yes and naming a file, as the brief was never saved.
+    ''' </summary>
     <Fact> Public Sub ExitAsksOnceAndEnds()
-        Dim Info As New ProcessStartInfo(Process.GetCurrentProcess().MainModule.FileName, """" & GetType(Runner).Assembly.Location & """ exit") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Dim Child = Process.Start(Info)
-        Dim Ended = Child.WaitForExit(30000)
-        If Not Ended Then Child.Kill()
-        Assert.True(Ended)
-        Assert.Equal(0, Child.ExitCode)
-        Assert.Equal("Unsaved data: File modified. Do you want to save your changes?" & vbLf, Child.StandardOutput.ReadToEnd())
+        Dim Saved = Path.Combine(WorkDir, "Exit.brf")
+        For Each Args In {"exit", "exit """ & Saved & """"}
+            Dim Info As New ProcessStartInfo(Process.GetCurrentProcess().MainModule.FileName, """" & GetType(Runner).Assembly.Location & """ " & Args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Dim Child = Process.Start(Info)
+            Dim Ended = Child.WaitForExit(30000)
+            If Not Ended Then Child.Kill()
+            Assert.True(Ended)
+            Assert.Equal(0, Child.ExitCode)
+            Assert.Equal("Unsaved data: File modified. Do you want to save your changes?" & vbLf, Child.StandardOutput.ReadToEnd())
+        Next
+        Assert.True(File.Exists(Saved))
     End Sub
 
     <Fact> Public Sub AboutShowsVersion()

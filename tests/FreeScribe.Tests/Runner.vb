@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Starts the program as Module1.Main does, from a work folder holding copies of FreeScribe.ini,
 ''' Styles and Plugins, and runs every Fact on the main window's thread once the window is shown;
-''' started with "exit", it adds a card and leaves through File→Exit instead.
+''' started with "exit", it adds a card and leaves through File→Exit instead, saving it under
+''' the name that follows "exit" if there is one.
 ''' </summary>
 Module Runner
     Public WorkDir As String = Path.Combine(Path.GetTempPath(), "FreeScribe.Tests." & Process.GetCurrentProcess().Id)
@@ -18,17 +19,24 @@ Module Runner
         Next
         ChDir(WorkDir)
         If Args.Contains("exit") Then
-            AddHandler FForm3.Shown, Sub() FForm3.BeginInvoke(New MethodInvoker(AddressOf AddCardAndExit))
+            AddHandler FForm3.Shown, Sub() FForm3.BeginInvoke(New MethodInvoker(Sub() AddCardAndExit(Args.Skip(1).FirstOrDefault())))
         Else
             AddHandler FForm3.Shown, AddressOf RunAll
         End If
         Module1.Main()
     End Sub
 
-    ''' <summary>Adds a card and chooses File→Exit, answering No; prints what was asked.</summary>
-    Private Sub AddCardAndExit()
+    ''' <summary>
+    ''' Adds a card and chooses File→Exit, answering No, or Yes and then the name to save under
+    ''' when one is given; prints what was asked.
+    ''' </summary>
+    Private Sub AddCardAndExit(ByVal SaveAs As String)
         AddCard(0, "", "Unsaved")
-        Console.WriteLine(Answer(Sub() FForm3.MenuItem2.PerformClick(), "No"))
+        If SaveAs Is Nothing Then
+            Console.WriteLine(Answer(Sub() FForm3.MenuItem2.PerformClick(), "No"))
+        Else
+            Answer(Sub() Console.WriteLine(Answer(Sub() FForm3.MenuItem2.PerformClick(), "Yes")), "Save", SaveAs)
+        End If
     End Sub
 
     Private Sub RunAll(ByVal sender As Object, ByVal e As EventArgs)
@@ -57,13 +65,14 @@ Module Runner
     ''' <summary>
     ''' Runs the action and answers the modal dialog that it opens as a user would: types into a
     ''' file dialog's name box (choosing its filter) or an input box, then presses the button
-    ''' with the given text. Returns the dialog's caption and message.
+    ''' with the given text; a dialog without that button is left to an enclosing Answer. Returns
+    ''' the dialog's caption and message.
     ''' </summary>
     Function Answer(ByVal Action As Action, ByVal Button As String, Optional ByVal Typed As String = Nothing, Optional ByVal Filter As Integer = 1) As String
         Dim Seen As String = ""
         Dim Ticker As New Timer With {.Interval = 50}
         AddHandler Ticker.Tick, Sub()
-                                    Dim Dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot FForm3)
+                                    Dim Dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot FForm3 AndAlso f.Controls.OfType(Of Button)().Any(Function(b) b.Text.Replace("&", "") = Button))
                                     If Dialog Is Nothing Then Exit Sub
                                     Ticker.Stop()
                                     Seen = Dialog.Text & ": " & Dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(Dialog)

@@ -61,9 +61,13 @@ Partial Public Class Form3
                     If (Trim(Sources(9, UBound(Sources, 2))) <> "") Then
                         TempStr = ""
                         ' The clipboard author list is rebuilt in place. Digits are collected in
-                        ' TempStr until a ChrW(1) closes one number.
-                        For TempVar2 = 1 To Len(Sources(9, UBound(Sources, 2)))
-                            If Mid(Sources(9, UBound(Sources, 2)), TempVar2, 1) = ChrW(1) Then
+                        ' TempStr until a ChrW(1) closes one number. They are read from the
+                        ' clipboard copy, which the rebuild leaves alone. Shift is the rebuilt
+                        ' list's length less the copy's, so copy position TempVar2 is TempVar2 +
+                        ' Shift in the rebuilt list.
+                        Dim Shift As Integer = 0
+                        For TempVar2 = 1 To Len(Clipboard_Source(9, TempVar3 + 1))
+                            If Mid(Clipboard_Source(9, TempVar3 + 1), TempVar2, 1) = ChrW(1) Then
                                 ' Clipboard author numbers are matched against column 0 of
                                 ' Clipboard_Author, not its array position.
                                 TempVar = GetClipAuthorPos(Val(TempStr))
@@ -80,16 +84,17 @@ Partial Public Class Form3
                                     ' followed by ChrW(1) becomes "12" followed by ChrW(1) when
                                     ' the author lands at index 12.
                                     Sources(9, UBound(Sources, 2)) =
-                                    Microsoft.VisualBasic.Left(Sources(9, UBound(Sources, 2)), TempVar2 - Len(TempStr) - 1) & Trim(Str(UBound(Authors, 2))) & Mid(Sources(9, UBound(Sources, 2)), TempVar2)
+                                    Microsoft.VisualBasic.Left(Sources(9, UBound(Sources, 2)), TempVar2 + Shift - Len(TempStr) - 1) & Trim(Str(UBound(Authors, 2))) & Mid(Sources(9, UBound(Sources, 2)), TempVar2 + Shift)
                                     ' The project author index follows 64 spaces after the name.
                                     FForm2.CheckedListBox1.Items.Add(Authors(1, UBound(Authors, 2)) & Space(64) & Trim(Str(UBound(Authors, 2))))
                                 Else 'Author is already present in project
                                     Sources(9, UBound(Sources, 2)) =
-                                    Microsoft.VisualBasic.Left(Sources(9, UBound(Sources, 2)), TempVar2 - Len(TempStr) - 1) & Trim(Str(TempVar4)) & Mid(Sources(9, UBound(Sources, 2)), TempVar2)
+                                    Microsoft.VisualBasic.Left(Sources(9, UBound(Sources, 2)), TempVar2 + Shift - Len(TempStr) - 1) & Trim(Str(TempVar4)) & Mid(Sources(9, UBound(Sources, 2)), TempVar2 + Shift)
                                 End If
+                                Shift = Len(Sources(9, UBound(Sources, 2))) - Len(Clipboard_Source(9, TempVar3 + 1))
                                 TempStr = ""
                             Else
-                                TempStr = TempStr & Mid(Sources(9, UBound(Sources, 2)), TempVar2, 1)
+                                TempStr = TempStr & Mid(Clipboard_Source(9, TempVar3 + 1), TempVar2, 1)
                             End If
                         Next TempVar2
                     End If

@@ -258,7 +258,8 @@ Public Class JobTests
     End Sub
 
     <Fact> Public Sub PastesCardWithSourceAuthorsAndImpact()
-        NewSource("Other", "")
+        ' Nine authors first, so the copied ones are numbered 10 and 11 and get 1 and 2.
+        NewSource("Other", "", "A", "B", "C", "D", "E", "F", "G", "H", "I")
         FForm1.Button2.PerformClick()
         NewSource("Nuclear Winter", "2004", "Alan Robock", "Owen Toon")
         Answer(Sub() FForm1.ComboBox2.SelectedIndex = 0, "OK", "Extinction")

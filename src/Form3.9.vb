@@ -5,8 +5,8 @@ Partial Public Class Form3
 	
 	''' <summary>
 	''' Returns the input unchanged unless StyleData entry 14 for the selected style is "1". It also
-	''' returns it unchanged when more than one month name matches, or when the year, month or day
-	''' stays zero.
+	''' returns it unchanged when more than one month name matches, when the year, month or day
+	''' stays zero, or when the day is past the month's end.
 	''' </summary>
 	Public Function ParseDate(ByVal PassDate As String) As String
 		
@@ -149,7 +149,8 @@ Partial Public Class Form3
 		
 		myDate = Format(DateSerial(intYear, intMonth, intDay), DateStyle)
 		
-		If intYear = 0 Or intMonth = 0 Or intDay = 0 Then
+		' A day past the month's end, such as April 31, rolls over in DateSerial and is refused.
+		If intYear = 0 Or intMonth = 0 Or intDay = 0 Or DateSerial(intYear, intMonth, intDay).Day <> intDay Then
 			myDate = BadDate
 		End If
 		

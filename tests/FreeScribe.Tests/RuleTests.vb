@@ -18,6 +18,7 @@ Public Class RuleTests
         Assert.Equal("Mar or May 2004", FForm3.ParseDate("Mar or May 2004"))
         Assert.Equal("spring 1999", FForm3.ParseDate("spring 1999"))
         Assert.Equal(1999, GlobalParseYear)
+        Assert.Equal("April 31, 2004", FForm3.ParseDate("April 31, 2004"))
     End Sub
 
     <Fact> Public Sub ExchangeTextEscapesAndRoundTrips()

@@ -142,8 +142,12 @@ Partial Public Class Form3
                                             End If
                                         Else
                                             ' Appends straight to this OutString, in the place of
-                                            ' the tag.
+                                            ' the tag, and what it appends counts in AndCount.
+                                            Dim Before As Integer = Len(OutString)
                                             Export_MunchSource(EvidenceOn)
+                                            If FoundAndable = True Then
+                                                AndCount += Len(OutString) - Before
+                                            End If
                                         End If
                                     Case "BODY>"
                                         BodyText = RemoveBracketParse(FForm6.ReparseStyleData(Evidence.Rows(EvidenceOn).Item(2)))
@@ -426,8 +430,12 @@ Partial Public Class Form3
                             End If
                         Case "AUTHORS>"
                             ' Column 9 of the source is handed over as it stands, and what it adds
-                            ' is not counted in AndCount here.
+                            ' counts in AndCount.
+                            Dim Before As Integer = Len(OutString)
                             Export_FormatAuthors(Sources(9, Val(Evidence.Rows(EvidenceOn).Item(0))))
+                            If FoundAndable = True Then
+                                AndCount += Len(OutString) - Before
+                            End If
 
                     End Select
 

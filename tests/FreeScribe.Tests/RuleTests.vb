@@ -48,12 +48,22 @@ Public Class RuleTests
         Sources(6, 1) = "Nature"
         Dim Saved = StyleString_Source
         StyleString_Source = "<ARTICLENAME>{, vol. <VOLUME>}{, <PUBLICATION>}{ (<DATE>)}"
+        Dim SavedCard = StyleString
         Try
             OutString = ""
             FForm3.Export_MunchSource(0)
             Assert.Equal("Nuclear Winter, Nature", OutString)
+            ' What the authors and a whole cited source append goes with their group too.
+            StyleString_Source = "<ARTICLENAME>{ by <AUTHORS>, vol. <VOLUME>}"
+            OutString = ""
+            FForm3.Export_MunchSource(0)
+            Assert.Equal("Nuclear Winter", OutString)
+            StyleString = "{<SOURCE>; <PAGE>}<BODY>"
+            Answer(Sub() FForm3.MenuItem21.PerformClick(), "Save", Path.Combine(WorkDir, "Groups.fsx"))
+            Assert.False(File.ReadAllText(Path.Combine(WorkDir, "Groups.fsx")).Contains("Nuclear"))
         Finally
             StyleString_Source = Saved
+            StyleString = SavedCard
         End Try
         OutString = ""
         BriefName = ""

@@ -447,7 +447,9 @@ Public Class Form6
             CurrentDir = CurDir()
             ChDir(LaunchDir)
             ' File number 1 is used directly, so no other file may be open under that number while
-            ' the style is written.
+            ' the style is written. Binary mode does not truncate, so an older file of the same
+            ' title is deleted first.
+            If Dir(".\Styles\" & TextBox4.Text & ".style") <> "" Then Kill(".\Styles\" & TextBox4.Text & ".style")
             FileOpen(1, ".\Styles\" & TextBox4.Text & ".style", OpenMode.Binary)
             ' The file layout, in this order: FSVersion, then for rows 1 to 13 an Integer length
             ' followed by the raw characters, then the ScanDates flag as a Boolean, then the
@@ -584,16 +586,18 @@ Public Class Form6
 
         Dim TempLine As String
         Dim TempStart As Integer
+        Dim TagAt As Integer
 
         ' Inside the loop the function's own name holds the code for the current tag only. The
         ' converted text is built up in StyleToParse, and that is what is returned.
         ReparseStyleData = ""
 
-        Do While InStr(StyleToParse, "<") <> 0
-            ' Take the text from the first "<" through the first ">", inclusive. Each pass
-            ' converts the leftmost tag, and the loop ends once no "<" remains, so a replacement
-            ' code must never contain "<".
-            TempLine = Mid(StyleToParse, InStr(StyleToParse, "<"), (InStr(StyleToParse, ">") - InStr(StyleToParse, "<")) + 1)
+        TagAt = InStr(StyleToParse, "<")
+        Do While TagAt <> 0
+            ' Take the text from the "<" at TagAt through the next ">", inclusive. Each pass
+            ' converts one tag and looks for the next after the code it spliced in, since a
+            ' number code can itself be "<" or ">" (31 or 33 plus 29).
+            TempLine = Mid(StyleToParse, TagAt, (InStr(TagAt, StyleToParse, ">") - TagAt) + 1)
             ' All prefix tests compare upper-cased text, so tag names are not case-sensitive.
             If Mid(UCase(TempLine), 1, 7) = "<INDENT" Then
                 ' Numeric tags read up to three characters after the tag name with Val, which
@@ -601,22 +605,22 @@ Public Class Form6
                 ' "<INDENT5>" reads "5>" as 5 and gives Chr(27) & "P" & Chr(34), and "<SIZE12>"
                 ' gives Chr(27) & "T" & Chr(41). The number must follow the name directly, since
                 ' "<INDENT=5>" reads as 0. Opening tags use Chr(27) and closing tags use Chr(28).
-                ReparseStyleData = (Chr(27) & "P") & Trim(CStr(Chr(CInt(Val(Mid(TempLine, 8, 3)) + 29))))
+                ReparseStyleData = (Chr(27) & "P") & Chr(CInt(Val(Mid(TempLine, 8, 3)) + 29))
                 ' Blank the tag to spaces of the same length rather than emptying it. The splice
                 ' below still needs that length, and the leading space makes every later prefix
                 ' test and the Select Case skip this tag.
                 TempLine = Space(Len(TempLine))
             End If
             If Mid(UCase(TempLine), 1, 8) = "</INDENT" Then
-                ReparseStyleData = (Chr(28) & "P") & Trim(CStr(Chr(CInt(Val(Mid(TempLine, 9, 3)) + 29))))
+                ReparseStyleData = (Chr(28) & "P") & Chr(CInt(Val(Mid(TempLine, 9, 3)) + 29))
                 TempLine = Space(Len(TempLine))
             End If
             If Mid(UCase(TempLine), 1, 5) = "<SIZE" Then
-                ReparseStyleData = (Chr(27) & "T") & Trim(CStr(Chr(CInt(Val(Mid(TempLine, 6, 3)) + 29))))
+                ReparseStyleData = (Chr(27) & "T") & Chr(CInt(Val(Mid(TempLine, 6, 3)) + 29))
                 TempLine = Space(Len(TempLine))
             End If
             If Mid(UCase(TempLine), 1, 6) = "</SIZE" Then
-                ReparseStyleData = (Chr(28) & "T") & Trim(CStr(Chr(CInt(Val(Mid(TempLine, 7, 3)) + 29))))
+                ReparseStyleData = (Chr(28) & "T") & Chr(CInt(Val(Mid(TempLine, 7, 3)) + 29))
                 TempLine = Space(Len(TempLine))
             End If
             If Mid(UCase(TempLine), 1, 6) = "<COLOR" Then
@@ -709,7 +713,8 @@ Public Class Form6
             ' even after being blanked, so the "<" position plus Len(TempLine) always lands just
             ' past the tag's ">" and the whole tag is removed. For example, "x<b>y" becomes "x" &
             ' Chr(27) & "FB" & "y".
-            StyleToParse = Strings.Left(StyleToParse, InStr(StyleToParse, "<") - 1) & ReparseStyleData & Mid(StyleToParse, (InStr(StyleToParse, "<") + Len(TempLine)))
+            StyleToParse = Strings.Left(StyleToParse, TagAt - 1) & ReparseStyleData & Mid(StyleToParse, (TagAt + Len(TempLine)))
+            TagAt = InStr(TagAt + Len(ReparseStyleData), StyleToParse, "<")
         Loop
         ' Square brackets become angle brackets only after every tag has been converted. This way
         ' placeholders such as "[TAG]" are stored as "<TAG>" instead of being turned into control

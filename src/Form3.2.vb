@@ -143,7 +143,7 @@ Partial Public Class Form3
         'MenuItem15
         '
         Me.MenuItem15.Index = 2
-        Me.MenuItem15.Shortcut = System.Windows.Forms.Shortcut.CtrlK
+        Me.MenuItem15.Shortcut = System.Windows.Forms.Shortcut.CtrlV
         Me.MenuItem15.Text = "&Paste"
         '
         'MenuItem16

@@ -79,7 +79,7 @@ Public Class Options
         ' This is -1 when no order has been chosen.
         FilePut(1, DateOrder.SelectedIndex)
         FilePut(1, Len(DefaultDateFmt.Text))
-        FilePut(1, DefaultDateFmt.Text, , False)
+        FilePut(1, DefaultDateFmt.Text, , True)
 
         FileClose(1)
 

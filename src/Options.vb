@@ -198,13 +198,14 @@ Public Class Options
         Dim LocalTempNumber As Integer = 0
 
         ' Literal angle brackets become square ones first, so the only "<" and ">" in the result
-        ' are the tags added below. Each pass replaces one character, so both loops end.
-        While InStr(StyleToParse, "<") <> 0
-            Mid$(StyleToParse, InStr(StyleToParse, "<")) = "["
-        End While
-        While InStr(StyleToParse, ">") <> 0
-            Mid$(StyleToParse, InStr(StyleToParse, ">")) = "]"
-        End While
+        ' are the tags added below. The number character of an indent or size code is skipped, as
+        ' 31 and 33 give "<" and ">" there.
+        Dim At As Integer
+        For At = 1 To Len(StyleToParse)
+            If At > 2 AndAlso InStr(Chr(27) & Chr(28), Mid$(StyleToParse, At - 2, 1)) > 0 AndAlso InStr("PT", Mid$(StyleToParse, At - 1, 1)) > 0 Then Continue For
+            If Mid$(StyleToParse, At, 1) = "<" Then Mid$(StyleToParse, At, 1) = "["
+            If Mid$(StyleToParse, At, 1) = ">" Then Mid$(StyleToParse, At, 1) = "]"
+        Next
 
         While InStr(StyleToParse, Chr(27)) <> 0
 

@@ -41,7 +41,10 @@ Public Class RuleTests
         Assert.Equal(Chr(27) & "FB<TAG>" & Chr(28) & "FB " & Chr(27) & "CF" & Chr(32) & "redx" & Chr(28) & "CF" & Chr(29) & " " & Chr(27) & "P" & Chr(31) & "y" & Chr(28) & "P" & Chr(31) & " " & Chr(27) & "BH", Stored)
         Assert.Equal(Edited, FOptions.ParseStyleForEdit(Stored))
         ' Size 31 and 33 give "<" and ">" as their number characters, and indent 3 a space.
-        Assert.Equal(Chr(27) & "T<a" & Chr(28) & "T<" & Chr(27) & "FB" & Chr(27) & "P b" & Chr(27) & "T>c", FForm6.ReparseStyleData("<size31>a</size31><b><indent3>b<size33>c"))
+        Edited = "<size31>a</size31><b><indent3>b<size33>c"
+        Stored = FForm6.ReparseStyleData(Edited)
+        Assert.Equal(Chr(27) & "T<a" & Chr(28) & "T<" & Chr(27) & "FB" & Chr(27) & "P b" & Chr(27) & "T>c", Stored)
+        Assert.Equal(Edited, FOptions.ParseStyleForEdit(Stored))
     End Sub
 
     <Fact> Public Sub OptionalGroupsDropWhenTheirFieldIsEmpty()

@@ -121,7 +121,7 @@ Partial Public Class Form3
 							intYear = CInt(Val(Mid(FOptions.BaseYear.Text, 1, 2)) * 100 + Val(DateParts(tempForVarName)))
 						End If
 						I = I + 1
-					ElseIf Val(DateParts(tempForVarName)) > 12 Then 
+					ElseIf Val(DateParts(tempForVarName)) > 12 And Val(DateParts(tempForVarName)) < 32 Then 
 						intDay = CInt(Val(DateParts(tempForVarName)))
 						If Mid(DateParsePref, I, 1) = "D" Then
 							I = I + 1

@@ -19,6 +19,7 @@ Public Class RuleTests
         Assert.Equal("spring 1999", FForm3.ParseDate("spring 1999"))
         Assert.Equal(1999, GlobalParseYear)
         Assert.Equal("April 31, 2004", FForm3.ParseDate("April 31, 2004"))
+        Assert.Equal("20040315", FForm3.ParseDate("20040315"))
     End Sub
 
     <Fact> Public Sub ExchangeTextEscapesAndRoundTrips()

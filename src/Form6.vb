@@ -593,10 +593,11 @@ Public Class Form6
         ReparseStyleData = ""
 
         TagAt = InStr(StyleToParse, "<")
-        Do While TagAt <> 0
+        Do While TagAt <> 0 AndAlso InStr(TagAt, StyleToParse, ">") <> 0
             ' Take the text from the "<" at TagAt through the next ">", inclusive. Each pass
             ' converts one tag and looks for the next after the code it spliced in, since a
-            ' number code can itself be "<" or ">" (31 or 33 plus 29).
+            ' number code can itself be "<" or ">" (31 or 33 plus 29). A "<" with no ">" after it,
+            ' as in "costs < benefits", is plain text and ends the loop.
             TempLine = Mid(StyleToParse, TagAt, (InStr(TagAt, StyleToParse, ">") - TagAt) + 1)
             ' All prefix tests compare upper-cased text, so tag names are not case-sensitive.
             If Mid(UCase(TempLine), 1, 7) = "<INDENT" Then

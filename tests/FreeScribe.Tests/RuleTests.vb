@@ -46,6 +46,7 @@ Public Class RuleTests
         Stored = FForm6.ReparseStyleData(Edited)
         Assert.Equal(Chr(27) & "T<a" & Chr(28) & "T<" & Chr(27) & "FB" & Chr(27) & "P b" & Chr(27) & "T>c", Stored)
         Assert.Equal(Edited, FOptions.ParseStyleForEdit(Stored))
+        Assert.Equal("costs < benefits", FForm6.ReparseStyleData("costs < benefits"))
     End Sub
 
     <Fact> Public Sub OptionalGroupsDropWhenTheirFieldIsEmpty()

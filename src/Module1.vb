@@ -169,35 +169,33 @@ Module Module1
         LaunchDir = CurDir()
         PrefLocation = LaunchDir & "\FreeScribe.ini"
         FileModified = False
-        Dim pl As System.IO.StreamReader
-        Dim libfile As String
-        libfile = Dir(".\Plugins\*.plugin")
-        Dim libidx As String
-        libidx = 0
-        Dim plog As String
+        Dim PluginReader As System.IO.StreamReader
+        Dim PluginFileName As String
+        PluginFileName = Dir(".\Plugins\*.plugin")
+        Dim PluginLine As String
         FForm3.SaveFileDialog2.Filter = "FreeScribe export file (*.fsx)|*.fsx"
-        If libfile <> "" Then
+        If PluginFileName <> "" Then
             Do
                 'search until done
-                pl = System.IO.File.OpenText(".\Plugins\" + libfile)
+                PluginReader = System.IO.File.OpenText(".\Plugins\" + PluginFileName)
                 ' Only the type line is upper-cased, so the type match ignores case. The filter
                 ' and program lines are used exactly as written.
-                plog = UCase(pl.ReadLine())
-                If plog = "PLUGINTYPE=EXPORT" Then
-                    plog = pl.ReadLine
-                    FForm3.SaveFileDialog2.Filter = FForm3.SaveFileDialog2.Filter + "|" + plog
+                PluginLine = UCase(PluginReader.ReadLine())
+                If PluginLine = "PLUGINTYPE=EXPORT" Then
+                    PluginLine = PluginReader.ReadLine
+                    FForm3.SaveFileDialog2.Filter = FForm3.SaveFileDialog2.Filter + "|" + PluginLine
                     ' PluginExes starts with slots 0 and 1, so the first plugin lands at index 2.
                     ' The .fsx filter is filter 1 and the first plugin filter is filter 2, so
                     ' PluginExes(FilterIndex) names the program for the chosen plugin filter.
                     ReDim Preserve PluginExes(UBound(PluginExes) + 1)
-                    plog = pl.ReadLine
-                    PluginExes(UBound(PluginExes)) = plog
+                    PluginLine = PluginReader.ReadLine
+                    PluginExes(UBound(PluginExes)) = PluginLine
                 End If
-                pl.Close()
-                libfile = Dir()
-                If libfile = "" Then GoTo nextfoo
+                PluginReader.Close()
+                PluginFileName = Dir()
+                If PluginFileName = "" Then GoTo PluginsScanned
             Loop
-nextfoo:
+PluginsScanned:
             ' Runs whenever any .plugin file exists. If none of them is an export plugin, index 2
             ' falls on "All files".
             FForm3.SaveFileDialog2.FilterIndex = 2
@@ -206,16 +204,16 @@ nextfoo:
         ' PluginExes.
         FForm3.SaveFileDialog2.Filter = FForm3.SaveFileDialog2.Filter & "|All files (*.*)|*.*"
 
-        Dim libfile2 As String
-        libfile2 = Dir(".\Styles\*.style")
-        If libfile2 <> "" Then
+        Dim StyleFileName As String
+        StyleFileName = Dir(".\Styles\*.style")
+        If StyleFileName <> "" Then
             Dim st As Single
             Dim n As Integer
             Dim sta As String
             Dim stb As Boolean
             Do
                 'search until done
-                FileOpen(1, ".\Styles\" & libfile2, OpenMode.Binary)
+                FileOpen(1, ".\Styles\" & StyleFileName, OpenMode.Binary)
                 ' A style file holds a Single version and then Integer-prefixed strings in a fixed
                 ' order. The reads must follow the writer's order exactly.
                 FileGet(1, st)
@@ -298,15 +296,15 @@ nextfoo:
                 FileClose(1)
                 ' StyleList item i matches StyleData column i. The name is the file name minus
                 ' ".style" (6 characters).
-                FOptions.StyleList.Items.Add(Left(libfile2, Len(libfile2) - 6))
+                FOptions.StyleList.Items.Add(Left(StyleFileName, Len(StyleFileName) - 6))
                 ' ReDim Preserve can only grow the last dimension, so records run along dimension
                 ' 2 and fields along dimension 1. After the loop there is always one spare empty
                 ' column at the end.
                 ReDim Preserve StyleData(UBound(StyleData, 1), UBound(StyleData, 2) + 1)
-                libfile2 = Dir()
-                If libfile2 = "" Then GoTo nextfoo2
+                StyleFileName = Dir()
+                If StyleFileName = "" Then GoTo StylesScanned
             Loop
-nextfoo2:
+StylesScanned:
         End If
         ' Must run after the style scan because the saved style name is looked up in StyleList. It
         ' must also run before the home folder checks, since it sets HomeFolder.
@@ -371,16 +369,16 @@ nextfoo2:
         Next
 
 
-        Dim FCar, FCag, FCab As Byte
-        FileGet(1, FCar)
-        FileGet(1, FCag)
-        FileGet(1, FCab)
+        Dim Red, Green, Blue As Byte
+        FileGet(1, Red)
+        FileGet(1, Green)
+        FileGet(1, Blue)
         ' Only RGB is stored, so alpha is always forced to 255.
-        FOptions.BG_Color1.BackColor = System.Drawing.Color.FromArgb(255, FCar, FCag, FCab)
-        FileGet(1, FCar)
-        FileGet(1, FCag)
-        FileGet(1, FCab)
-        FOptions.BG_Color2.BackColor = System.Drawing.Color.FromArgb(255, FCar, FCag, FCab)
+        FOptions.BG_Color1.BackColor = System.Drawing.Color.FromArgb(255, Red, Green, Blue)
+        FileGet(1, Red)
+        FileGet(1, Green)
+        FileGet(1, Blue)
+        FOptions.BG_Color2.BackColor = System.Drawing.Color.FromArgb(255, Red, Green, Blue)
 
         If PrefVersion >= 0.2 Then
             FileGet(1, FOptions.Autosave.Checked)

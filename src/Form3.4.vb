@@ -44,7 +44,7 @@ Partial Public Class Form3
 								Case Else
 									BracketStart = False
 									If Itemfound = True Then
-										Call Export_RemoveNull((BracketLen))
+										Export_RemoveNull(BracketLen)
 									End If
 							End Select
 						Case Else
@@ -149,7 +149,7 @@ Partial Public Class Form3
 						End If
 					End If
 					' Val of text that is not a number gives 0.
-					Call Export_MunchAuthors((CInt(Val(Tmp))))
+					Export_MunchAuthors(CInt(Val(Tmp)))
 					If Count < Len(AuthorList) - 1 Then
 						OutString = OutString & ", "
 					End If
@@ -183,7 +183,7 @@ Partial Public Class Form3
 		
 		If FileModified = True Then
 			
-			Ans = MsgBox("File modified. Are you sure you want to proceed? (You will lose all unsaved data!)", MsgBoxStyle.Question + vbCritical + MsgBoxStyle.YesNo + 0, "Unsaved data")
+			Ans = MsgBox("File modified. Are you sure you want to proceed? (You will lose all unsaved data!)", MsgBoxStyle.Question + vbCritical + MsgBoxStyle.YesNo, "Unsaved data")
 			
 			
 		Else
@@ -228,7 +228,7 @@ Partial Public Class Form3
 	
     Private Sub SaveFile()
 		
-		Dim SQL As String
+		Dim FieldText As String
 		Dim i, l As Integer
 		
 		'Check if already exists
@@ -245,13 +245,9 @@ Partial Public Class Form3
 		FileOpen(1, SaveFileDialog1.FileName, OpenMode.Binary)
 		
 		
-		Dim StrTmp As String
-		
-		StrTmp = "FSB"
-		
 		' Fixed-length strings carry no length descriptor. Each string field is therefore preceded
 		' by its Len.
-		FilePut(1, StrTmp, , True)
+		FilePut(1, "FSB", , True)
 		FilePut(1, FSVersion)
 		FilePut(1, Date.Now)
 		
@@ -264,34 +260,34 @@ Partial Public Class Form3
 		FilePut(1, UBound(Sources, 2))
 		
 		For i = 1 To UBound(Sources, 2)
-			FilePut(1, Len((Sources(0, i))))
+			FilePut(1, Len(Sources(0, i)))
 			FilePut(1, Sources(0, i), , True)
 			
-			FilePut(1, Len((Sources(1, i))))
+			FilePut(1, Len(Sources(1, i)))
 			FilePut(1, Sources(1, i), , True)
 			
-			FilePut(1, Len((Sources(2, i))))
+			FilePut(1, Len(Sources(2, i)))
 			FilePut(1, Sources(2, i), , True)
 			
-			FilePut(1, Len((Sources(3, i))))
+			FilePut(1, Len(Sources(3, i)))
 			FilePut(1, Sources(3, i), , True)
 			
-			FilePut(1, Len((Sources(4, i))))
+			FilePut(1, Len(Sources(4, i)))
 			FilePut(1, Sources(4, i), , True)
 			
-			FilePut(1, Len((Sources(5, i))))
+			FilePut(1, Len(Sources(5, i)))
 			FilePut(1, Sources(5, i), , True)
 			
-			FilePut(1, Len((Sources(6, i))))
+			FilePut(1, Len(Sources(6, i)))
 			FilePut(1, Sources(6, i), , True)
 			
-			FilePut(1, Len((Sources(7, i))))
+			FilePut(1, Len(Sources(7, i)))
 			FilePut(1, Sources(7, i), , True)
 			
-			FilePut(1, Len((Sources(8, i))))
+			FilePut(1, Len(Sources(8, i)))
 			FilePut(1, Sources(8, i), , True)
 			
-			FilePut(1, Len((Sources(9, i))))
+			FilePut(1, Len(Sources(9, i)))
 			FilePut(1, Sources(9, i), , True)
 			
 		Next i
@@ -300,59 +296,59 @@ Partial Public Class Form3
 		
 		FilePut(1, UBound(Authors, 2))
 		For i = 1 To UBound(Authors, 2)
-			FilePut(1, Len((Authors(1, i))))
+			FilePut(1, Len(Authors(1, i)))
 			FilePut(1, Authors(1, i), , True)
 			
-			FilePut(1, Len((Authors(2, i))))
+			FilePut(1, Len(Authors(2, i)))
 			FilePut(1, Authors(2, i), , True)
 			
-			FilePut(1, Len((Authors(3, i))))
+			FilePut(1, Len(Authors(3, i)))
 			FilePut(1, Authors(3, i), , True)
 			
 		Next i
 		'* now store the group names
 		FilePut(1, FForm1.ComboBox2.Items.Count - 1)
 		For i = 1 To FForm1.ComboBox2.Items.Count - 1
-			SQL = CStr(FForm1.ComboBox2.Items(i))
+			FieldText = CStr(FForm1.ComboBox2.Items(i))
 			
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 		Next i
 		'* now the Evidence record array
 		FilePut(1, Evidence.Rows.Count)
 		For l = 0 To Evidence.Rows.Count - 1
 			
-			SQL = CStr(Evidence.Rows(l).Item(0))
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FieldText = CStr(Evidence.Rows(l).Item(0))
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 			
-			SQL = CStr(Evidence.Rows(l).Item(1))
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FieldText = CStr(Evidence.Rows(l).Item(1))
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 			
-			SQL = CStr(Evidence.Rows(l).Item(2))
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FieldText = CStr(Evidence.Rows(l).Item(2))
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 			
-			SQL = CStr(Evidence.Rows(l).Item(3))
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FieldText = CStr(Evidence.Rows(l).Item(3))
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 			
-			SQL = CStr(Evidence.Rows(l).Item(4))
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FieldText = CStr(Evidence.Rows(l).Item(4))
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 			
-			SQL = CStr(Evidence.Rows(l).Item(5))
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FieldText = CStr(Evidence.Rows(l).Item(5))
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 			
-			SQL = CStr(Evidence.Rows(l).Item(6))
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FieldText = CStr(Evidence.Rows(l).Item(6))
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 			
-			SQL = CStr(Evidence.Rows(l).Item(7))
-			FilePut(1, Len((SQL)))
-			FilePut(1, SQL, , True)
+			FieldText = CStr(Evidence.Rows(l).Item(7))
+			FilePut(1, Len(FieldText))
+			FilePut(1, FieldText, , True)
 			
 			
 		Next l

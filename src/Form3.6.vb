@@ -53,11 +53,11 @@ Partial Public Class Form3
         BriefName = Dir(OpenFileDialog1.FileName)
         ' Removes the last four characters of the file name from the display name.
         BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 4)
-        Dim temp63 As String
+        Dim Signature As String
         ' Three characters so that FileGet reads exactly the 3-byte signature.
-        temp63 = "   " 'ensure that string is large enough for initial read
-        FileGet(1, temp63)
-        If temp63 <> "FSB" Then
+        Signature = "   " 'ensure that string is large enough for initial read
+        FileGet(1, Signature)
+        If Signature <> "FSB" Then
             MsgBox("The file you selected is not a valid FreeScribe brief, or is corrupted.", vbExclamation, "Error")
             FileClose(1)
             Exit Sub
@@ -301,7 +301,6 @@ InvalidBrief:
 
         'Is the correct file?
         FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
-        FileLine = ""
         FileLine = UCase(LineInput(1))
         If FileLine <> "<XBRIEF>" Then
             MsgBox("The file you selected is not a valid Evidence Scribe brief, or is corrupted.", vbExclamation, "Error")
@@ -323,34 +322,34 @@ InvalidBrief:
         Evidence.Rows.Clear()
 
         Dim source_index As Integer
-        Dim GlobalFileType As String
-        Dim HeieraLevel1 As String
-        Dim HeieraLevel2 As String
-        Dim Temp_Source_Type As String
+        Dim TopLevelTag As String
+        Dim HierarchyLevel1 As String
+        Dim HierarchyLevel2 As String
+        Dim SourceType As String
         Do Until EOF(1)
             FileLine = LineInput(1)
-            GlobalFileType = WhatXMLTag(FileLine)
-            If GlobalFileType = "METADATA" Then
+            TopLevelTag = WhatXMLTag(FileLine)
+            If TopLevelTag = "METADATA" Then
                 ' Metadata is skipped up to its closing tag.
                 Do Until WhatXMLTag(FileLine) = "/METADATA"
                     If EOF(1) Then GoTo CutShort
                     FileLine = LineInput(1)
                 Loop
-            ElseIf GlobalFileType = "DATA" Then
+            ElseIf TopLevelTag = "DATA" Then
                 Do Until WhatXMLTag(FileLine) = "/DATA"
 
                     If EOF(1) Then GoTo CutShort
                     FileLine = LineInput(1)
-                    HeieraLevel1 = WhatXMLTag(FileLine)
-                    If HeieraLevel1 = "SOURCES" Then
+                    HierarchyLevel1 = WhatXMLTag(FileLine)
+                    If HierarchyLevel1 = "SOURCES" Then
                         Do Until WhatXMLTag(FileLine) = "/SOURCES"
                             If EOF(1) Then GoTo CutShort
                             FileLine = LineInput(1)
-                            HeieraLevel2 = WhatXMLTag(FileLine)
-                            If HeieraLevel2 = "ID" Then
+                            HierarchyLevel2 = WhatXMLTag(FileLine)
+                            If HierarchyLevel2 = "ID" Then
                                 ' IDs in the text format start at 0, while the arrays use index 0
                                 ' as an unused slot, so ID 5 is stored at index 6.
-                                Dim IdValue As Double = (Val(BetweenTags(FileLine)) + 1)
+                                Dim IdValue As Double = Val(BetweenTags(FileLine)) + 1
                                 ' Capping the index at the file's byte length stops one line with
                                 ' a huge ID from forcing a huge array.
                                 If IdValue < 0 OrElse IdValue > LOF(1) Then
@@ -364,44 +363,44 @@ InvalidBrief:
                                 ' sources are indexed by the second subscript. A lower ID than one
                                 ' already read never shrinks the array.
                                 ReDim Preserve Sources(UBound(Sources), Math.Max(source_index, UBound(Sources, 2)))
-                            ElseIf HeieraLevel2 = "SOURCE_TYPE" Then
-                                Temp_Source_Type = BetweenTags(FileLine)
-                                If Temp_Source_Type = "FIELDS" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_TYPE" Then
+                                SourceType = BetweenTags(FileLine)
+                                If SourceType = "FIELDS" Then
                                     ' "2" marks a full source and "1" a plaintext one, the same
                                     ' codes the binary loader tests.
                                     Sources(3, source_index) = "2"
-                                ElseIf Temp_Source_Type = "PLAINTEXT" Then
+                                ElseIf SourceType = "PLAINTEXT" Then
                                     Sources(3, source_index) = "1"
                                 End If
-                            ElseIf HeieraLevel2 = "SOURCE_PLAINTEXT" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_PLAINTEXT" Then
                                 Sources(8, source_index) = ParseESEv_In(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "SOURCE_NAME" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_NAME" Then
                                 ' The display name goes only into the list; it is not kept in
                                 ' Sources.
                                 FForm1.ComboBox1.Items.Add(WebUtility.HtmlDecode(BetweenTags(FileLine)) & Space(128) & Trim(Str(source_index)))
-                            ElseIf HeieraLevel2 = "SOURCE_URL" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_URL" Then
                                 Sources(1, source_index) = ParseESEv_In(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "SOURCE_TITLE" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_TITLE" Then
                                 Sources(2, source_index) = WebUtility.HtmlDecode(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "SOURCE_DATE" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_DATE" Then
                                 Sources(4, source_index) = ParseESDate_In(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "SOURCE_PUBLICATION" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_PUBLICATION" Then
                                 Sources(6, source_index) = WebUtility.HtmlDecode(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "SOURCE_ID" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_ID" Then
                                 Sources(7, source_index) = WebUtility.HtmlDecode(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "SOURCE_CREDENTIALS" Then
-                                Dim LoadingTempString As String = ParseESEv_In(BetweenTags(FileLine))
-                                If Trim(LoadingTempString) <> "" Then
+                            ElseIf HierarchyLevel2 = "SOURCE_CREDENTIALS" Then
+                                Dim Credentials As String = ParseESEv_In(BetweenTags(FileLine))
+                                If Trim(Credentials) <> "" Then
                                     ' Each non-blank credential becomes a new author at the end of
                                     ' the array.
                                     ReDim Preserve Authors(UBound(Authors), UBound(Authors, 2) + 1)
-                                    Authors(1, UBound(Authors, 2)) = LoadingTempString
-                                    FForm2.CheckedListBox1.Items.Add(LoadingTempString & Space(64) & Str(UBound(Authors, 2)))
+                                    Authors(1, UBound(Authors, 2)) = Credentials
+                                    FForm2.CheckedListBox1.Items.Add(Credentials & Space(64) & Str(UBound(Authors, 2)))
                                     ' Stores the author number (Str adds a leading space) followed
                                     ' by Chr(1).
                                     Sources(9, source_index) = Str(UBound(Authors, 2)) & Chr(1)
                                 End If
-                            ElseIf HeieraLevel2 = "/SOURCES" Then
+                            ElseIf HierarchyLevel2 = "/SOURCES" Then
                                 ' A plaintext source is listed only at its closing tag, because
                                 ' its name and type can arrive in any order before it.
                                 If Sources(3, source_index) = "1" Then
@@ -411,30 +410,30 @@ InvalidBrief:
                             End If
                         Loop
 
-                    ElseIf HeieraLevel1 = "EVIDENCES" Then
+                    ElseIf HierarchyLevel1 = "EVIDENCES" Then
                         ' Each card starts blank, so a field it omits does not keep the last
                         ' card's value.
                         ReDim EvidenceBackCode(UBound(EvidenceBackCode))
                         Do Until WhatXMLTag(FileLine) = "/EVIDENCES"
                             If EOF(1) Then GoTo CutShort
                             FileLine = LineInput(1)
-                            HeieraLevel2 = WhatXMLTag(FileLine)
-                            If HeieraLevel2 = "SOURCE_ID" Then
+                            HierarchyLevel2 = WhatXMLTag(FileLine)
+                            If HierarchyLevel2 = "SOURCE_ID" Then
                                 ' Shifted by one like the source IDs, so the card points at the
                                 ' same array slot.
                                 EvidenceBackCode(0) = Trim(Str(Val(BetweenTags(FileLine)) + 1))
-                            ElseIf HeieraLevel2 = "TAG" Then
+                            ElseIf HierarchyLevel2 = "TAG" Then
                                 EvidenceBackCode(1) = WebUtility.HtmlDecode(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "EVIDENCE" Then
+                            ElseIf HierarchyLevel2 = "EVIDENCE" Then
                                 EvidenceBackCode(2) = ParseESEv_In(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "CATEGORY" Then
+                            ElseIf HierarchyLevel2 = "CATEGORY" Then
                                 EvidenceBackCode(3) = WebUtility.HtmlDecode(BetweenTags(FileLine))
-                            ElseIf HeieraLevel2 = "IMPACT" Then
+                            ElseIf HierarchyLevel2 = "IMPACT" Then
                                 EvidenceBackCode(6) = WebUtility.HtmlDecode(BetweenTags(FileLine))
                                 If Trim(EvidenceBackCode(6)) <> "" And Not IsImpactPresent(Trim(EvidenceBackCode(6))) Then
                                     FForm1.ComboBox2.Items.Add(EvidenceBackCode(6))
                                 End If
-                            ElseIf HeieraLevel2 = "/EVIDENCES" Then
+                            ElseIf HierarchyLevel2 = "/EVIDENCES" Then
                                 Exit Do
                             End If
                         Loop
@@ -449,12 +448,12 @@ InvalidBrief:
                         If Evidence.Rows(Evidence.Rows.Count - 1).Item(5) Is DBNull.Value Then Evidence.Rows(Evidence.Rows.Count - 1).Item(5) = ""
                         If Evidence.Rows(Evidence.Rows.Count - 1).Item(6) Is DBNull.Value Then Evidence.Rows(Evidence.Rows.Count - 1).Item(6) = ""
                         If Evidence.Rows(Evidence.Rows.Count - 1).Item(7) Is DBNull.Value Then Evidence.Rows(Evidence.Rows.Count - 1).Item(7) = ""
-                    ElseIf HeieraLevel1 = "/DATA" Then
+                    ElseIf HierarchyLevel1 = "/DATA" Then
                         Exit Do
                     End If
                 Loop
 
-            ElseIf GlobalFileType = "/XBRIEF" Then
+            ElseIf TopLevelTag = "/XBRIEF" Then
                 Exit Do
             Else
                 ' Unknown top-level tags are reported, and reading goes on.

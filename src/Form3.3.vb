@@ -20,8 +20,8 @@ Partial Public Class Form3
         'Setup for application.
         SaveFileDialog2.FileName = BriefName
         Results = SaveFileDialog2.ShowDialog
-        ' 1 is DialogResult.OK; Cancel or closing the dialog exports nothing.
-        If Results = 1 Then
+        ' Cancel or closing the dialog exports nothing.
+        If Results = DialogResult.OK Then
 
             Dim CurrentDir As String, SectionName As String
             Dim FileName As String = SaveFileDialog2.FileName
@@ -402,11 +402,11 @@ Partial Public Class Form3
                         Case "DATE>"
                             ' The emptiness test uses the ParseDate result, so a date that parses
                             ' to nothing drops its group.
-                            Dim Datey As String = ParseDate(Trim(Sources(4, Val(Evidence.Rows(EvidenceOn).Item(0)))))
-                            If Datey = "" And FoundAndable = True Then SkipEverything = True
-                            OutString &= Datey
+                            Dim SourceDate As String = ParseDate(Trim(Sources(4, Val(Evidence.Rows(EvidenceOn).Item(0)))))
+                            If SourceDate = "" And FoundAndable = True Then SkipEverything = True
+                            OutString &= SourceDate
                             If FoundAndable = True Then
-                                AndCount += Len(Datey)
+                                AndCount += Len(SourceDate)
                             End If
 
                         Case "ORGANIZATION>"

@@ -76,7 +76,7 @@ Partial Public Class Form3
 				
 					' Format Authors To Output XML
 					OutString = ""
-					Export_FormatAuthors((Sources(9, RowIdx)))
+					Export_FormatAuthors(Sources(9, RowIdx))
 					OutString = ParseESEv_Out(OutString)
 				
 					If Trim(OutString) <> "" Then 'Credentials

@@ -141,7 +141,7 @@ Partial Public Class Form3
         Else
             FForm1.ComboBox1.SelectedIndex = -1
             For Count = 2 To FForm1.ComboBox1.Items.Count - 1
-                If Val(Strings.Right(FForm1.ComboBox1.Items(Count), 6)) = Val((Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0))) Then FForm1.ComboBox1.SelectedIndex = Count : Exit For
+                If Val(Strings.Right(FForm1.ComboBox1.Items(Count), 6)) = Val(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0)) Then FForm1.ComboBox1.SelectedIndex = Count : Exit For
             Next Count
         End If
 

@@ -4,15 +4,15 @@ Partial Public Class Form3
     Inherits System.Windows.Forms.Form
 
     Private Sub MenuItem15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem15.Click
-        Dim TempStr As String
+        Dim AuthorNumber As String
         Dim TempVar As Integer
-        Dim TempVar2 As Integer
-        Dim TempVar3 As Integer
+        Dim Position As Integer
+        Dim ClipColumn As Integer
 
         ' Clipboard columns are walked from last to first and each is inserted at the same current
         ' row, so the pasted block keeps its clipboard order. The column at UBound itself is never
         ' pasted.
-        For TempVar3 = UBound(Clipboard_Ev, 2) - 1 To 0 Step -1
+        For ClipColumn = UBound(Clipboard_Ev, 2) - 1 To 0 Step -1
             Evidence.Rows.Add(New Object() {""})
             ' A blank row was added at the end. Columns 0 to 7 are shifted down one row from the
             ' end to just below the current row, which frees the current row for the pasted card.
@@ -28,52 +28,52 @@ Partial Public Class Form3
             Next TempVar
 
             'Paste
-            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = Clipboard_Ev(0, TempVar3)
-            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(1) = Clipboard_Ev(1, TempVar3)
-            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2) = Clipboard_Ev(2, TempVar3)
-            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(3) = Clipboard_Ev(3, TempVar3)
-            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(4) = Clipboard_Ev(4, TempVar3)
-            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(5) = Clipboard_Ev(5, TempVar3)
-            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6) = Clipboard_Ev(6, TempVar3)
-            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(7) = Clipboard_Ev(7, TempVar3)
+            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = Clipboard_Ev(0, ClipColumn)
+            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(1) = Clipboard_Ev(1, ClipColumn)
+            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2) = Clipboard_Ev(2, ClipColumn)
+            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(3) = Clipboard_Ev(3, ClipColumn)
+            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(4) = Clipboard_Ev(4, ClipColumn)
+            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(5) = Clipboard_Ev(5, ClipColumn)
+            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6) = Clipboard_Ev(6, ClipColumn)
+            Evidence.Rows(DataGrid1.CurrentRowIndex).Item(7) = Clipboard_Ev(7, ClipColumn)
 
             'Add sources
             If (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) <> "HEAD") And (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) <> "TEXT") And Val(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0)) > 0 Then
                 ' Clipboard_Source is indexed one above the Clipboard_Ev column. Rows marked HEAD
                 ' or TEXT, and cards with no source ("0"), carry no source and skip this step.
-                TempVar = IsSourcePresent(TempVar3 + 1)
+                TempVar = IsSourcePresent(ClipColumn + 1)
 
                 If TempVar = 0 Then 'Source not present
                     ' Only the last dimension can grow under ReDim Preserve, so each new source is
                     ' appended at UBound.
                     ReDim Preserve Sources(UBound(Sources, 1), UBound(Sources, 2) + 1)
-                    Sources(1, UBound(Sources, 2)) = Clipboard_Source(1, TempVar3 + 1)
-                    Sources(2, UBound(Sources, 2)) = Clipboard_Source(2, TempVar3 + 1)
-                    Sources(3, UBound(Sources, 2)) = Clipboard_Source(3, TempVar3 + 1)
-                    Sources(4, UBound(Sources, 2)) = Clipboard_Source(4, TempVar3 + 1)
-                    Sources(5, UBound(Sources, 2)) = Clipboard_Source(5, TempVar3 + 1)
-                    Sources(6, UBound(Sources, 2)) = Clipboard_Source(6, TempVar3 + 1)
-                    Sources(7, UBound(Sources, 2)) = Clipboard_Source(7, TempVar3 + 1)
-                    Sources(8, UBound(Sources, 2)) = Clipboard_Source(8, TempVar3 + 1)
-                    Sources(9, UBound(Sources, 2)) = Clipboard_Source(9, TempVar3 + 1)
+                    Sources(1, UBound(Sources, 2)) = Clipboard_Source(1, ClipColumn + 1)
+                    Sources(2, UBound(Sources, 2)) = Clipboard_Source(2, ClipColumn + 1)
+                    Sources(3, UBound(Sources, 2)) = Clipboard_Source(3, ClipColumn + 1)
+                    Sources(4, UBound(Sources, 2)) = Clipboard_Source(4, ClipColumn + 1)
+                    Sources(5, UBound(Sources, 2)) = Clipboard_Source(5, ClipColumn + 1)
+                    Sources(6, UBound(Sources, 2)) = Clipboard_Source(6, ClipColumn + 1)
+                    Sources(7, UBound(Sources, 2)) = Clipboard_Source(7, ClipColumn + 1)
+                    Sources(8, UBound(Sources, 2)) = Clipboard_Source(8, ClipColumn + 1)
+                    Sources(9, UBound(Sources, 2)) = Clipboard_Source(9, ClipColumn + 1)
 
                     'Copy authors to project authors
                     If (Trim(Sources(9, UBound(Sources, 2))) <> "") Then
-                        TempStr = ""
+                        AuthorNumber = ""
                         ' The clipboard author list is rebuilt in place. Digits are collected in
-                        ' TempStr until a ChrW(1) closes one number. They are read from the
+                        ' AuthorNumber until a ChrW(1) closes one number. They are read from the
                         ' clipboard copy, which the rebuild leaves alone. Shift is the rebuilt
-                        ' list's length less the copy's, so copy position TempVar2 is TempVar2 +
+                        ' list's length less the copy's, so Position in the copy is Position +
                         ' Shift in the rebuilt list.
                         Dim Shift As Integer = 0
-                        For TempVar2 = 1 To Len(Clipboard_Source(9, TempVar3 + 1))
-                            If Mid(Clipboard_Source(9, TempVar3 + 1), TempVar2, 1) = ChrW(1) Then
+                        For Position = 1 To Len(Clipboard_Source(9, ClipColumn + 1))
+                            If Mid(Clipboard_Source(9, ClipColumn + 1), Position, 1) = ChrW(1) Then
                                 ' Clipboard author numbers are matched against column 0 of
                                 ' Clipboard_Author, not its array position.
-                                TempVar = GetClipAuthorPos(Val(TempStr))
-                                Dim TempVar4 As Integer
-                                TempVar4 = IsAuthorPresent(TempVar)
-                                If TempVar4 = 0 Then 'Clipboard author is not yet present in Current Project
+                                TempVar = GetClipAuthorPos(Val(AuthorNumber))
+                                Dim ProjectAuthor As Integer
+                                ProjectAuthor = IsAuthorPresent(TempVar)
+                                If ProjectAuthor = 0 Then 'Clipboard author is not yet present in Current Project
                                     ReDim Preserve Authors(UBound(Authors, 1), UBound(Authors, 2) + 1)
                                     Authors(1, UBound(Authors, 2)) = Clipboard_Author(1, TempVar)
                                     Authors(2, UBound(Authors, 2)) = Clipboard_Author(2, TempVar)
@@ -84,19 +84,19 @@ Partial Public Class Form3
                                     ' followed by ChrW(1) becomes "12" followed by ChrW(1) when
                                     ' the author lands at index 12.
                                     Sources(9, UBound(Sources, 2)) =
-                                    Microsoft.VisualBasic.Left(Sources(9, UBound(Sources, 2)), TempVar2 + Shift - Len(TempStr) - 1) & Trim(Str(UBound(Authors, 2))) & Mid(Sources(9, UBound(Sources, 2)), TempVar2 + Shift)
+                                    Microsoft.VisualBasic.Left(Sources(9, UBound(Sources, 2)), Position + Shift - Len(AuthorNumber) - 1) & Trim(Str(UBound(Authors, 2))) & Mid(Sources(9, UBound(Sources, 2)), Position + Shift)
                                     ' The project author index follows 64 spaces after the name.
                                     FForm2.CheckedListBox1.Items.Add(Authors(1, UBound(Authors, 2)) & Space(64) & Trim(Str(UBound(Authors, 2))))
                                 Else 'Author is already present in project
                                     Sources(9, UBound(Sources, 2)) =
-                                    Microsoft.VisualBasic.Left(Sources(9, UBound(Sources, 2)), TempVar2 + Shift - Len(TempStr) - 1) & Trim(Str(TempVar4)) & Mid(Sources(9, UBound(Sources, 2)), TempVar2 + Shift)
+                                    Microsoft.VisualBasic.Left(Sources(9, UBound(Sources, 2)), Position + Shift - Len(AuthorNumber) - 1) & Trim(Str(ProjectAuthor)) & Mid(Sources(9, UBound(Sources, 2)), Position + Shift)
                                 End If
-                                Shift = Len(Sources(9, UBound(Sources, 2))) - Len(Clipboard_Source(9, TempVar3 + 1))
-                                TempStr = ""
+                                Shift = Len(Sources(9, UBound(Sources, 2))) - Len(Clipboard_Source(9, ClipColumn + 1))
+                                AuthorNumber = ""
                             Else
-                                TempStr = TempStr & Mid(Clipboard_Source(9, TempVar3 + 1), TempVar2, 1)
+                                AuthorNumber = AuthorNumber & Mid(Clipboard_Source(9, ClipColumn + 1), Position, 1)
                             End If
-                        Next TempVar2
+                        Next Position
                     End If
 
                     If Sources(3, UBound(Sources, 2)) = "1" Then
@@ -122,7 +122,7 @@ Partial Public Class Form3
                 End If
             End If
             FileModified = True
-        Next TempVar3
+        Next ClipColumn
     End Sub
 
     Function IsSourcePresent(ByVal SourceNum As Integer) As Integer
@@ -217,7 +217,7 @@ Partial Public Class Form3
     End Sub
 
     Private Sub DeleteEvidence(ByVal AskBefore As Boolean)
-        Dim TempArray(0) As Integer
+        Dim SelectedRows(0) As Integer
         Dim SomethingDeleted As Boolean
         Dim TempVar As Integer
         Dim TempVar2 As Integer
@@ -228,29 +228,29 @@ Partial Public Class Form3
                 ' leaves every row in place.
                 If SomethingDeleted = False And AskBefore = True Then
                     If MsgBox("Are you sure you want to delete the selected cards?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Confirm delete") = MsgBoxResult.Yes Then
-                        TempArray(UBound(TempArray)) = TempVar
-                        ' TempArray always ends with one unused slot, so the count of stored
-                        ' indices is UBound(TempArray).
-                        ReDim Preserve TempArray(UBound(TempArray) + 1)
+                        SelectedRows(UBound(SelectedRows)) = TempVar
+                        ' SelectedRows always ends with one unused slot, so the count of stored
+                        ' indices is UBound(SelectedRows).
+                        ReDim Preserve SelectedRows(UBound(SelectedRows) + 1)
                     Else
                         Exit Sub
                     End If
                 Else
-                    TempArray(UBound(TempArray)) = TempVar
-                    ReDim Preserve TempArray(UBound(TempArray) + 1)
+                    SelectedRows(UBound(SelectedRows)) = TempVar
+                    ReDim Preserve SelectedRows(UBound(SelectedRows) + 1)
                 End If
                 SomethingDeleted = True
             End If
         Next
         If SomethingDeleted = True Then
-            For TempVar = 0 To UBound(TempArray) - 1
-                Evidence.Rows(TempArray(TempVar)).Delete()
+            For TempVar = 0 To UBound(SelectedRows) - 1
+                Evidence.Rows(SelectedRows(TempVar)).Delete()
                 ' Accepted at once, so the row leaves the table even when it was saved or loaded
                 ' before. Indices were collected in ascending order, so each deletion lowers the
                 ' stored index of every later selected row by one.
                 Evidence.AcceptChanges()
-                For TempVar2 = TempVar + 1 To UBound(TempArray) - 1
-                    TempArray(TempVar2) -= 1
+                For TempVar2 = TempVar + 1 To UBound(SelectedRows) - 1
+                    SelectedRows(TempVar2) -= 1
                 Next
             Next
             FileModified = True

@@ -29,10 +29,10 @@ Partial Public Class Form3
 		
 		' Each pass overwrites one separator with a space, so the split below sees only spaces.
 		Do While InStr(PassDate, "/")
-			Mid$(PassDate, InStr(PassDate, "/"), 2147483647) = " "
+			Mid$(PassDate, InStr(PassDate, "/")) = " "
 		Loop 
 		Do While InStr(PassDate, ",")
-			Mid$(PassDate, InStr(PassDate, ","), 2147483647) = " "
+			Mid$(PassDate, InStr(PassDate, ",")) = " "
 		Loop 
 		
 		' Matching is by substring, so any word holding JAN, MAR and so on counts. Two hits make
@@ -54,7 +54,7 @@ Partial Public Class Form3
 			intMonth = 4
 			intCount = intCount + 1
 		End If
-		If InStr(UCase(PassDate), "MAY") Or InStr(UCase(PassDate), "MAY") Then
+		If InStr(UCase(PassDate), "MAY") Then
 			intMonth = 5
 			intCount = intCount + 1
 		End If
@@ -96,8 +96,8 @@ Partial Public Class Form3
 		DateParts = Split(PassDate, " ")
 		
 		I = 1
-		Dim tempForVarName As Integer
-		For tempForVarName = 0 To UBound(DateParts)
+		Dim Part As Integer
+		For Part = 0 To UBound(DateParts)
 			If intMonth > 0 And Mid(DateParsePref, I, 1) = "M" Then
 				I = I + 1
 			End If
@@ -107,44 +107,44 @@ Partial Public Class Form3
 			If intYear > 0 And Mid(DateParsePref, I, 1) = "Y" Then
 				I = I + 1
 			End If
-			If Len(Trim(DateParts(tempForVarName))) = 4 And Trim(Str(Val(DateParts(tempForVarName)))) = Trim(DateParts(tempForVarName)) Then
-				intYear = CInt(Val(DateParts(tempForVarName)))
+			If Len(Trim(DateParts(Part))) = 4 And Trim(Str(Val(DateParts(Part)))) = Trim(DateParts(Part)) Then
+				intYear = CInt(Val(DateParts(Part)))
 			Else
-				If Val(DateParts(tempForVarName)) > 0 Then
+				If Val(DateParts(Part)) > 0 Then
 					' Two-digit year window: a value below the last two digits of BaseYear uses
 					' TopYear's century, otherwise BaseYear's. With BaseYear "1950" and TopYear
 					' 2049, "07" gives 2007 and "85" gives 1985.
-					If Len(Trim(DateParts(tempForVarName))) = 2 AndAlso Mid(DateParsePref, I, 1) = "Y" Then 
-						If Val(DateParts(tempForVarName)) < Val(Mid(FOptions.BaseYear.Text, 3, 2)) Then
-							intYear = CInt(Int(FOptions.TopYear.Value / 100) * 100 + Val(DateParts(tempForVarName)))
+					If Len(Trim(DateParts(Part))) = 2 AndAlso Mid(DateParsePref, I, 1) = "Y" Then 
+						If Val(DateParts(Part)) < Val(Mid(FOptions.BaseYear.Text, 3, 2)) Then
+							intYear = CInt(Int(FOptions.TopYear.Value / 100) * 100 + Val(DateParts(Part)))
 						Else
-							intYear = CInt(Val(Mid(FOptions.BaseYear.Text, 1, 2)) * 100 + Val(DateParts(tempForVarName)))
+							intYear = CInt(Val(Mid(FOptions.BaseYear.Text, 1, 2)) * 100 + Val(DateParts(Part)))
 						End If
 						I = I + 1
-					ElseIf Val(DateParts(tempForVarName)) > 12 And Val(DateParts(tempForVarName)) < 32 Then 
-						intDay = CInt(Val(DateParts(tempForVarName)))
+					ElseIf Val(DateParts(Part)) > 12 And Val(DateParts(Part)) < 32 Then 
+						intDay = CInt(Val(DateParts(Part)))
 						If Mid(DateParsePref, I, 1) = "D" Then
 							I = I + 1
 						End If
-					ElseIf intCount = 0 And Val(DateParts(tempForVarName)) <= 12 Then 
+					ElseIf intCount = 0 And Val(DateParts(Part)) <= 12 Then 
 						If Mid(DateParsePref, I, 1) = "M" Then 
-							intMonth = CInt(Val(DateParts(tempForVarName)))
+							intMonth = CInt(Val(DateParts(Part)))
 							I = I + 1
 						Else
-							If Val(DateParts(tempForVarName)) < 32 Then
-								intDay = CInt(Val(DateParts(tempForVarName)))
+							If Val(DateParts(Part)) < 32 Then
+								intDay = CInt(Val(DateParts(Part)))
 								I = I + 1
 							End If
 						End If
 					Else
-						If Val(DateParts(tempForVarName)) < 32 Then
-							intDay = CInt(Val(DateParts(tempForVarName)))
+						If Val(DateParts(Part)) < 32 Then
+							intDay = CInt(Val(DateParts(Part)))
 							I = I + 1
 						End If
 					End If
 				End If
 			End If
-		Next tempForVarName
+		Next Part
 		
 		
 		myDate = Format(DateSerial(intYear, intMonth, intDay), DateStyle)

@@ -247,7 +247,7 @@ Public Class Form6
             i = UseText.SelectionStart
             Bold1.BackColor = System.Drawing.Color.Gray
             Bold1.Tag = "active"
-            UseText.Text = CStr(CStr(Strings.Left(UseText.Text, UseText.SelectionStart) & "<b>" & Mid(UseText.Text, UseText.SelectionStart + 1)))
+            UseText.Text = CStr(Strings.Left(UseText.Text, UseText.SelectionStart) & "<b>" & Mid(UseText.Text, UseText.SelectionStart + 1))
             With UseText
                 .Focus()
                 .SelectionLength = 0
@@ -291,7 +291,7 @@ Public Class Form6
             i = UseText.SelectionStart
             Italic1.BackColor = System.Drawing.Color.Gray
             Italic1.Tag = "active"
-            UseText.Text = CStr(CStr(Strings.Left(UseText.Text, UseText.SelectionStart) & "<i>" & Mid(UseText.Text, UseText.SelectionStart + 1)))
+            UseText.Text = CStr(Strings.Left(UseText.Text, UseText.SelectionStart) & "<i>" & Mid(UseText.Text, UseText.SelectionStart + 1))
             With UseText
                 .Focus()
                 .SelectionLength = 0
@@ -334,7 +334,7 @@ Public Class Form6
             i = UseText.SelectionStart
             Underline1.BackColor = System.Drawing.Color.Gray
             Underline1.Tag = "active"
-            UseText.Text = CStr(CStr(Strings.Left(UseText.Text, UseText.SelectionStart) & "<u>" & Mid(UseText.Text, UseText.SelectionStart + 1)))
+            UseText.Text = CStr(Strings.Left(UseText.Text, UseText.SelectionStart) & "<u>" & Mid(UseText.Text, UseText.SelectionStart + 1))
             With UseText
                 .Focus()
                 .SelectionLength = 0
@@ -377,7 +377,7 @@ Public Class Form6
             i = UseText.SelectionStart
             Strike1.BackColor = System.Drawing.Color.Gray
             Strike1.Tag = "active"
-            UseText.Text = CStr(CStr(Strings.Left(UseText.Text, UseText.SelectionStart) & "<strike>" & Mid(UseText.Text, UseText.SelectionStart + 1)))
+            UseText.Text = CStr(Strings.Left(UseText.Text, UseText.SelectionStart) & "<strike>" & Mid(UseText.Text, UseText.SelectionStart + 1))
             With UseText
                 .Focus()
                 .SelectionLength = 0
@@ -406,7 +406,6 @@ Public Class Form6
     Public Sub Button1Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim CurrentDir As String
         Dim LastStyle As Integer
-        Dim FilesToClose() As Integer
 
         ' Remember the selection so it can be restored and activated after the list entry is
         ' renamed.
@@ -434,7 +433,7 @@ Public Class Form6
             ReDim Preserve StyleData(UBound(StyleData, 1), UBound(StyleData, 2) + 1)
 
             DontActivateStyle = True
-            FOptions.StyleList.Items.Add(CStr(TextBox4.Text))
+            FOptions.StyleList.Items.Add(TextBox4.Text)
             DontActivateStyle = False
 
             ' Selecting the new entry makes SelectedIndex point at the column just filled, which
@@ -488,9 +487,7 @@ Public Class Form6
             FilePut(1, ScanDates.Checked)
             FilePut(1, Len(StyleData(15, FOptions.StyleList.SelectedIndex)))
             FilePut(1, StyleData(15, FOptions.StyleList.SelectedIndex), , True)
-            ReDim FilesToClose(0)
-            FilesToClose(0) = 1
-            FileClose(FilesToClose)
+            FileClose(1)
             ChDir(CurrentDir)
 
             Me.Hide()
@@ -560,15 +557,13 @@ Public Class Form6
             FilePut(1, ScanDates.Checked)
             FilePut(1, Len(StyleData(15, FOptions.StyleList.SelectedIndex)))
             FilePut(1, StyleData(15, FOptions.StyleList.SelectedIndex), , True)
-            ReDim FilesToClose(0)
-            FilesToClose(0) = 1
-            FileClose(FilesToClose)
+            FileClose(1)
             ChDir(CurrentDir)
 
             ' DontActivateStyle is set only while the list entry changes and is cleared right
             ' after.
             DontActivateStyle = True
-            FOptions.StyleList.Items(FOptions.StyleList.SelectedIndex) = CStr(TextBox4.Text)
+            FOptions.StyleList.Items(FOptions.StyleList.SelectedIndex) = TextBox4.Text
             DontActivateStyle = False
             ' Reselect the remembered entry and activate it so the saved changes take effect.
             FOptions.StyleList.SelectedIndex = LastStyle
@@ -722,13 +717,13 @@ Public Class Form6
         ' codes by the loop above.
         Do While InStr(StyleToParse, "[") <> 0
             ' The Mid statement replaces no more characters than its one-character replacement, so
-            ' each pass changes exactly one "[" despite the large length.
-            Mid(StyleToParse, InStr(StyleToParse, "["), 2147483647) = "<"
+            ' each pass changes exactly one "[".
+            Mid(StyleToParse, InStr(StyleToParse, "[")) = "<"
         Loop
         Do While InStr(StyleToParse, "]") <> 0
-            Mid(StyleToParse, InStr(StyleToParse, "]"), 2147483647) = ">"
+            Mid(StyleToParse, InStr(StyleToParse, "]")) = ">"
         Loop
-        Return (StyleToParse)
+        Return StyleToParse
 
     End Function
 

@@ -91,7 +91,6 @@ Public Class Options
         DateParsePref = Microsoft.VisualBasic.Right(DateOrder.SelectedItem, 3) + " "
 
         Me.Hide()
-        Exit Sub
 
     End Sub
 
@@ -194,8 +193,8 @@ Public Class Options
     ''' or "&lt;/XX&gt;".
     ''' </summary>
     Function ParseStyleForEdit(ByVal StyleToParse As String) As String
-        Dim LocalTemp As String = ""
-        Dim LocalTempNumber As Integer = 0
+        Dim TagText As String = ""
+        Dim ValueLength As Integer = 0
 
         ' Literal angle brackets become square ones first, so the only "<" and ">" in the result
         ' are the tags added below. The number character of an indent or size code is skipped, as
@@ -209,128 +208,128 @@ Public Class Options
 
         While InStr(StyleToParse, Chr(27)) <> 0
 
-            Dim LocalTemp2 As String
-            LocalTemp2 = Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 1, 2)
+            Dim Code As String
+            Code = Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 1, 2)
 
             ' For P and T the second character carries a number as its code minus 29, so Chr(27) &
             ' "P" & Chr(31) gives "<indent2>".
-            If Mid$(LocalTemp2, 1, 1) = "P" Then
-                LocalTemp = "<indent" & Trim$(Str$(Asc(Mid$(LocalTemp2, 2, 1)) - 29)) & ">"
-                LocalTemp2 = "$$"
+            If Mid$(Code, 1, 1) = "P" Then
+                TagText = "<indent" & Trim$(Str$(Asc(Mid$(Code, 2, 1)) - 29)) & ">"
+                Code = "$$"
             End If
-            If Mid$(LocalTemp2, 1, 1) = "T" Then
-                LocalTemp = "<size" & Trim$(Str$((Asc(Mid$(LocalTemp2, 2, 1)) - 29))) & ">"
-                LocalTemp2 = "$$"
+            If Mid$(Code, 1, 1) = "T" Then
+                TagText = "<size" & Trim$(Str$((Asc(Mid$(Code, 2, 1)) - 29))) & ">"
+                Code = "$$"
             End If
 
             ' For CF, CB and FT the character after the code holds the value's length plus 29.
             ' That character is removed and ">" is put after the value, then the marker and code
             ' become "<color=". For example, Chr(27) & "CF" & Chr(32) & "red" becomes
             ' "<color=red>".
-            If LocalTemp2 = "CF" Then
-                LocalTemp = "<color="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
+            If Code = "CF" Then
+                TagText = "<color="
+                ValueLength = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
                 StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + LocalTempNumber)
-                ' "$$" marks a code already handled above, so the Select Case leaves LocalTemp
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + ValueLength) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + ValueLength)
+                ' "$$" marks a code already handled above, so the Select Case leaves TagText
                 ' alone.
-                LocalTemp2 = "$$"
+                Code = "$$"
             End If
 
-            If LocalTemp2 = "CB" Then
-                LocalTemp = "<bcolor="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
+            If Code = "CB" Then
+                TagText = "<bcolor="
+                ValueLength = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
                 StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + LocalTempNumber)
-                LocalTemp2 = "$$"
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + ValueLength) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + ValueLength)
+                Code = "$$"
             End If
 
-            If LocalTemp2 = "FT" Then
-                LocalTemp = "<font="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
+            If Code = "FT" Then
+                TagText = "<font="
+                ValueLength = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3, 1)) - 29
                 StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + LocalTempNumber)
-                LocalTemp2 = "$$"
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) + 2 + ValueLength) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3 + ValueLength)
+                Code = "$$"
             End If
 
 
-            Select Case LocalTemp2
-                Case "FB" : LocalTemp = "<b>"
-                Case "FI" : LocalTemp = "<i>"
-                Case "FU" : LocalTemp = "<u>"
-                Case "FS" : LocalTemp = "<strike>"
-                Case "JL" : LocalTemp = "<jleft>"
-                Case "JR" : LocalTemp = "<jright>"
-                Case "JC" : LocalTemp = "<jcenter>"
-                Case "HY" : LocalTemp = "<url>"
-                Case "LU" : LocalTemp = "<ul>"
-                Case "LO" : LocalTemp = "<ol>"
-                Case "LI" : LocalTemp = "<li>"
-                Case "BH" : LocalTemp = "<halfbreak>"
+            Select Case Code
+                Case "FB" : TagText = "<b>"
+                Case "FI" : TagText = "<i>"
+                Case "FU" : TagText = "<u>"
+                Case "FS" : TagText = "<strike>"
+                Case "JL" : TagText = "<jleft>"
+                Case "JR" : TagText = "<jright>"
+                Case "JC" : TagText = "<jcenter>"
+                Case "HY" : TagText = "<url>"
+                Case "LU" : TagText = "<ul>"
+                Case "LO" : TagText = "<ol>"
+                Case "LI" : TagText = "<li>"
+                Case "BH" : TagText = "<halfbreak>"
                 Case "$$"
-                Case Else : LocalTemp = "<" & LocalTemp2 & ">"
+                Case Else : TagText = "<" & Code & ">"
             End Select
 
             ' Replaces the marker and its two code letters, which are always three characters.
             ' This removes the marker, so the loop moves on to the next one.
-            StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) - 1) & LocalTemp & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3)
+            StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(27)) - 1) & TagText & Mid$(StyleToParse, InStr(StyleToParse, Chr(27)) + 3)
 
         End While
 
         While InStr(StyleToParse, Chr(28)) <> 0
 
-            Dim LocalTemp2 As String
-            LocalTemp2 = Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 1, 2)
+            Dim Code As String
+            Code = Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 1, 2)
 
-            If Mid$(LocalTemp2, 1, 1) = "P" Then
-                LocalTemp = "</indent" & Trim$(Str$(Asc(Mid$(LocalTemp2, 2, 1)) - 29)) & ">"
-                LocalTemp2 = "$$"
+            If Mid$(Code, 1, 1) = "P" Then
+                TagText = "</indent" & Trim$(Str$(Asc(Mid$(Code, 2, 1)) - 29)) & ">"
+                Code = "$$"
             End If
-            If Mid$(LocalTemp2, 1, 1) = "T" Then
-                LocalTemp = "</size" & Trim$(Str$((Asc(Mid$(LocalTemp2, 2, 1)) - 29))) & ">"
-                LocalTemp2 = "$$"
+            If Mid$(Code, 1, 1) = "T" Then
+                TagText = "</size" & Trim$(Str$((Asc(Mid$(Code, 2, 1)) - 29))) & ">"
+                Code = "$$"
             End If
 
-            If LocalTemp2 = "CF" Then
-                LocalTemp = "</color="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
+            If Code = "CF" Then
+                TagText = "</color="
+                ValueLength = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
                 StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + LocalTempNumber)
-                LocalTemp2 = "$$"
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + ValueLength) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + ValueLength)
+                Code = "$$"
             End If
 
-            If LocalTemp2 = "CB" Then
-                LocalTemp = "</bcolor="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
+            If Code = "CB" Then
+                TagText = "</bcolor="
+                ValueLength = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
                 StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + LocalTempNumber)
-                LocalTemp2 = "$$"
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + ValueLength) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + ValueLength)
+                Code = "$$"
             End If
 
-            If LocalTemp2 = "FT" Then
-                LocalTemp = "</font="
-                LocalTempNumber = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
+            If Code = "FT" Then
+                TagText = "</font="
+                ValueLength = Asc(Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3, 1)) - 29
                 StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2) & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 4)
-                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + LocalTempNumber) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + LocalTempNumber)
-                LocalTemp2 = "$$"
+                StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) + 2 + ValueLength) & ">" & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3 + ValueLength)
+                Code = "$$"
             End If
 
-            Select Case LocalTemp2
-                Case "FB" : LocalTemp = "</b>"
-                Case "FI" : LocalTemp = "</i>"
-                Case "FU" : LocalTemp = "</u>"
-                Case "FS" : LocalTemp = "</strike>"
-                Case "JL" : LocalTemp = "</jleft>"
-                Case "JR" : LocalTemp = "</jright>"
-                Case "JC" : LocalTemp = "</jcenter>"
-                Case "HY" : LocalTemp = "</url>"
-                Case "LU" : LocalTemp = "</ul>"
-                Case "LO" : LocalTemp = "</ol>"
-                Case "LI" : LocalTemp = "</li>"
+            Select Case Code
+                Case "FB" : TagText = "</b>"
+                Case "FI" : TagText = "</i>"
+                Case "FU" : TagText = "</u>"
+                Case "FS" : TagText = "</strike>"
+                Case "JL" : TagText = "</jleft>"
+                Case "JR" : TagText = "</jright>"
+                Case "JC" : TagText = "</jcenter>"
+                Case "HY" : TagText = "</url>"
+                Case "LU" : TagText = "</ul>"
+                Case "LO" : TagText = "</ol>"
+                Case "LI" : TagText = "</li>"
                 Case "$$"
-                Case Else : LocalTemp = "</" & LocalTemp2 & ">"
+                Case Else : TagText = "</" & Code & ">"
             End Select
-            StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) - 1) & LocalTemp & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3)
+            StyleToParse = Microsoft.VisualBasic.Left(StyleToParse, InStr(StyleToParse, Chr(28)) - 1) & TagText & Mid$(StyleToParse, InStr(StyleToParse, Chr(28)) + 3)
         End While
 
         ParseStyleForEdit = StyleToParse

@@ -35,34 +35,34 @@ Public Class Form1
         Dim Errors As String
         Dim Flag As Boolean = False
 
-        Errors = "You are missing the following required items:" & Chr(13)
+        Errors = "You are missing the following required items:" & vbCr
         If ComboBox1.SelectedIndex = -1 And FOptions.Standards_Source.Checked = True Then
             Flag = True
-            Errors = Errors & "    Source" & Chr(13)
+            Errors = Errors & "    Source" & vbCr
         End If
         If TextBox1.Text = "" And FOptions.Standards_Tag.Checked = True Then
             Flag = True
-            Errors = Errors & "    Tag" & Chr(13)
+            Errors = Errors & "    Tag" & vbCr
         End If
         If RichTextBox1.Text = "" And FOptions.Standards_Evidence.Checked = True Then
             Flag = True
-            Errors = Errors & "    Evidence" & Chr(13)
+            Errors = Errors & "    Evidence" & vbCr
         End If
         If ComboBox3.Text = "" And FOptions.Standards_Category.Checked = True Then
             Flag = True
-            Errors = Errors & "    Category" & Chr(13)
+            Errors = Errors & "    Category" & vbCr
         End If
         If ComboBox2.SelectedIndex < 1 And FOptions.Standards_Impact.Checked = True Then
             Flag = True
-            Errors = Errors & "    Impact" & Chr(13)
+            Errors = Errors & "    Impact" & vbCr
         End If
         If TextBox2.Text = "" And FOptions.Standards_PageNumber.Checked = True Then
             Flag = True
-            Errors = Errors & "    Page Number" & Chr(13)
+            Errors = Errors & "    Page Number" & vbCr
         End If
         If TextBox3.Text = "" And FOptions.Standards_Summary.Checked = True Then
             Flag = True
-            Errors = Errors & "    Summary" & Chr(13)
+            Errors = Errors & "    Summary" & vbCr
         End If
 
         If Flag = True Then

@@ -145,16 +145,16 @@ Public Class Form2
         Dim Errors As String
         Dim Flag As Boolean = False
 
-        Errors = "You are missing the following required items:" & Chr(13)
+        Errors = "You are missing the following required items:" & vbCr
         ' The required-field checks depend on the option settings. With Standards_Flag on, a
         ' missing item only warns and the add goes ahead. With it off, the add is rejected.
         If TextBox10.Text = "" And FOptions.Standards_Source_Credentials.Checked = True Then
             Flag = True
-            Errors = Errors & "    Author Credentials" & Chr(13)
+            Errors = Errors & "    Author Credentials" & vbCr
         End If
         If TextBox11.Text = "" And FOptions.Standards_Source_CredentialURL.Checked = True Then
             Flag = True
-            Errors = Errors & "    Credentials URL" & Chr(13)
+            Errors = Errors & "    Credentials URL" & vbCr
         End If
 
         If Flag = True Then
@@ -188,14 +188,14 @@ Public Class Form2
             Dim Errors As String
             Dim Flag As Boolean = False
 
-            Errors = "You are missing the following required items:" & Chr(13)
+            Errors = "You are missing the following required items:" & vbCr
             If TextBox10.Text = "" And FOptions.Standards_Source_Credentials.Checked = True Then
                 Flag = True
-                Errors = Errors & "    Author Credentials" & Chr(13)
+                Errors = Errors & "    Author Credentials" & vbCr
             End If
             If TextBox11.Text = "" And FOptions.Standards_Source_CredentialURL.Checked = True Then
                 Flag = True
-                Errors = Errors & "    Credentials URL" & Chr(13)
+                Errors = Errors & "    Credentials URL" & vbCr
             End If
 
             If Flag = True Then
@@ -238,33 +238,33 @@ Public Class Form2
         Dim Errors As String
         Dim Flag As Boolean = False
 
-        Errors = "You are missing the following required items:" & Chr(13)
+        Errors = "You are missing the following required items:" & vbCr
         ' In text entry mode ("1") the detailed field checks are skipped. Only the free-text
         ' citation is stored for display.
         If SourceEntryMode <> "1" Then
             If TextBox1.Text = "" And FOptions.Standards_Source_URL.Checked = True Then
                 Flag = True
-                Errors = Errors & "    Article URL" & Chr(13)
+                Errors = Errors & "    Article URL" & vbCr
             End If
             If TextBox2.Text = "" And FOptions.Standards_Source_Name.Checked = True Then
                 Flag = True
-                Errors = Errors & "    Article Title" & Chr(13)
+                Errors = Errors & "    Article Title" & vbCr
             End If
             If TextBox4.Text = "" And FOptions.Standards_Source_Date.Checked = True Then
                 Flag = True
-                Errors = Errors & "    Article Date" & Chr(13)
+                Errors = Errors & "    Article Date" & vbCr
             End If
             If TextBox5.Text = "" And FOptions.Standards_Source_Organization.Checked = True Then
                 Flag = True
-                Errors = Errors & "    Organization" & Chr(13)
+                Errors = Errors & "    Organization" & vbCr
             End If
             If TextBox6.Text = "" And FOptions.Standards_Source_Publication.Checked = True Then
                 Flag = True
-                Errors = Errors & "    Publication" & Chr(13)
+                Errors = Errors & "    Publication" & vbCr
             End If
             If TextBox7.Text = "" And FOptions.Standards_Source_Volume.Checked = True Then
                 Flag = True
-                Errors = Errors & "    Volume/Issue" & Chr(13)
+                Errors = Errors & "    Volume/Issue" & vbCr
             End If
         End If
 

@@ -34,7 +34,7 @@ Public Class Form5
             Words = 1
             'count spaces
             For Letter = 1 To Len(Evidence.Rows(Count).Item(2))
-                If InStr(" " & Chr(10), Mid(CStr(Evidence.Rows(Count).Item(2)), Letter, 1)) Then Words = Words + 1
+                If InStr(" " & vbLf, Mid(CStr(Evidence.Rows(Count).Item(2)), Letter, 1)) Then Words = Words + 1
             Next
             TotalWords = TotalWords + Words
             If Words > MaxWords Then MaxWords = Words

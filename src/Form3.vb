@@ -9,23 +9,15 @@ Partial Class Form3
     End Sub
     'Form overrides dispose to clean up the component list.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' disposing is True only on an explicit Dispose call, not from the finalizer, so managed
-        ' components are released only on that path.
         If disposing Then
-            ' The container may be Nothing, so it is checked before use.
             If Not components Is Nothing Then
                 components.Dispose()
             End If
         End If
-        ' The base call runs on both paths so the form and its child controls are always released.
         MyBase.Dispose(disposing)
     End Sub
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
-    ''' <summary>
-    ''' Reassigning a WithEvents field moves its Handles-clause handlers from the old object to the
-    ''' new one.
-    ''' </summary>
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
         Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
         Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
@@ -68,20 +60,8 @@ Partial Class Form3
         Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
         Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
         Friend WithEvents SaveFileDialog2 As System.Windows.Forms.SaveFileDialog
-        ''' <summary>
-        ''' Being WithEvents, the hotkey component's events can be handled with Handles clauses in
-        ''' this class.
-        ''' </summary>
         Friend WithEvents SystemWideHotkeyComponent1 As MCLHotkey.SystemWideHotkeyComponent
-        ''' <summary>
-        ''' Declared without WithEvents, so its events cannot be named in a Handles clause and need
-        ''' AddHandler instead.
-        ''' </summary>
         Friend SplitContainer1 As System.Windows.Forms.SplitContainer
-        ''' <summary>
-        ''' These Private fields cannot be reached from other classes in the project, unlike the
-        ''' Friend controls above.
-        ''' </summary>
         Private ImageList2 As System.Windows.Forms.ImageList
         Private ToolBarButton7 As System.Windows.Forms.ToolBarButton
         Private ToolBarButton6 As System.Windows.Forms.ToolBarButton

@@ -15,7 +15,7 @@ Partial Public Class Form3
         Dim Authors As Boolean
         Dim PageNumber As Boolean
 		Dim Count As Integer
-		Dim Tmp As String
+		Dim TagName As String
 		Dim BracketLen As Integer
 		Dim Itemfound As Boolean
 		Dim BracketStart As Boolean
@@ -33,7 +33,7 @@ Partial Public Class Form3
 				Case 0
 					Select Case Mid(StyleStringTmp, Count, 1)
 						Case "<"
-							Tmp = ""
+							TagName = ""
 							StateVar = 1
 						Case "{", "}"
 							Select Case Mid(StyleStringTmp, Count, 1)
@@ -54,12 +54,12 @@ Partial Public Class Form3
 							End If
 					End Select
 				Case 1
-					Tmp = Tmp & Mid(StyleStringTmp, Count, 1)
+					TagName = TagName & Mid(StyleStringTmp, Count, 1)
 					If Mid(StyleStringTmp, Count, 1) = ">" Then
 						StateVar = 0
-						' Tmp holds the name plus ">". Matching ignores case, and an unknown tag
+						' TagName holds the name plus ">". Matching ignores case, and an unknown tag
 						' writes nothing.
-						Select Case UCase(Tmp)
+						Select Case UCase(TagName)
 							Case UCase("BriefName>")
 								If BriefName = "" And BracketStart = True Then
 									Itemfound = True
@@ -128,11 +128,11 @@ Partial Public Class Form3
 		
 		Dim Count As Integer
 		Dim AuthorCount As Integer
-		Dim Tmp As String
+		Dim AuthorNumber As String
 		
 		AuthorCount = 0
 		Count = 0
-		Tmp = ""
+		AuthorNumber = ""
 		
 		For Count = 1 To Len(AuthorList)
 			Select Case Mid(AuthorList, Count, 1)
@@ -149,13 +149,13 @@ Partial Public Class Form3
 						End If
 					End If
 					' Val of text that is not a number gives 0.
-					Export_MunchAuthors(CInt(Val(Tmp)))
+					Export_MunchAuthors(CInt(Val(AuthorNumber)))
 					If Count < Len(AuthorList) - 1 Then
 						OutString = OutString & ", "
 					End If
-					Tmp = ""
+					AuthorNumber = ""
 				Case Else
-					Tmp = Tmp & Mid(AuthorList, Count, 1)
+					AuthorNumber = AuthorNumber & Mid(AuthorList, Count, 1)
 			End Select
 		Next Count
 		
